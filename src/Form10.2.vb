@@ -243,7 +243,7 @@ Partial Public Class Form10
             ' The flag is cleared before Navigate so Wait only ends on this load or on the
             ' timeout.
             DocumentLoadCompleted = False
-            WebBrowser10.Navigate(HTTP_Prefix & EGAT_PPAD_ServerURL & URL33)
+            WebBrowser10.Navigate(HTTP_Prefix & ALVIVIA_PPAD_ServerURL & URL33)
             ' The timeout is set in seconds and Wait takes milliseconds.
             Wait(EIM_Connect_Timeout * 1000, DocumentLoadCompleted)
             DeleteTemporaryInternetFilesAfterNavigate()
@@ -316,7 +316,7 @@ Partial Public Class Form10
                     ' uses the raised i, so it gets the next attempt's longer wait.
                     If i <= EIM_RetryConnection And InStr(1, WebBrowser10.DocumentTitle, "FINISH:") = 0 Then
                         DocumentLoadCompleted = False
-                        WebBrowser10.Navigate(HTTP_Prefix & EGAT_PPAD_ServerURL & URL33)
+                        WebBrowser10.Navigate(HTTP_Prefix & ALVIVIA_PPAD_ServerURL & URL33)
                         Wait((EIM_Connect_Timeout + (i - 1) * EIM_IncrementalStep) * 1000, DocumentLoadCompleted)
                     End If
                     DeleteTemporaryInternetFilesAfterNavigate()

@@ -35,7 +35,7 @@ Partial Public Class Form10
             ' The flag must be cleared before Navigate. Wait returns when a DocumentCompleted
             ' handler sets it or when the timeout runs out.
             DocumentLoadCompleted = False
-            WebBrowser10.Navigate(HTTP_Prefix & EGAT_PPAD_ServerURL & URL33)
+            WebBrowser10.Navigate(HTTP_Prefix & ALVIVIA_PPAD_ServerURL & URL33)
             Wait(EIM_Connect_Timeout * 1000, DocumentLoadCompleted)
             DeleteTemporaryInternetFilesAfterNavigate()
 
@@ -141,7 +141,7 @@ Partial Public Class Form10
                     ' title checked below is the response to the last submit.
                     If i <= EIM_RetryConnection And InStr(1, WebBrowser10.DocumentTitle, "FINISH:") = 0 Then
                         DocumentLoadCompleted = False
-                        WebBrowser10.Navigate(HTTP_Prefix & EGAT_PPAD_ServerURL & URL33)
+                        WebBrowser10.Navigate(HTTP_Prefix & ALVIVIA_PPAD_ServerURL & URL33)
                         Wait((EIM_Connect_Timeout + (i - 1) * EIM_IncrementalStep) * 1000, DocumentLoadCompleted)
                     End If
 
@@ -354,13 +354,13 @@ Partial Public Class Form10
 
         ' Attachments are checked with CheckErrorInput rather than CheckErrorInputOracle, and the
         ' message below names a shorter set of forbidden characters.
-        EmptyError = EmptyError + Form1.CheckErrorInput(ComboBox1.Text, True)
-        EmptyError = EmptyError + Form1.CheckErrorInput(ComboBox2.Text, True)
+        EmptyError = EmptyError + Form8.CheckErrorInput(ComboBox1.Text, True)
+        EmptyError = EmptyError + Form8.CheckErrorInput(ComboBox2.Text, True)
 
         If EmptyError = 0 Then
 
             DocumentLoadCompleted = False
-            WebBrowser19.Navigate(HTTP_Prefix & EGAT_PPAD_ServerURL & URL26_XX)
+            WebBrowser19.Navigate(HTTP_Prefix & ALVIVIA_PPAD_ServerURL & URL26_XX)
             Wait(EIM_Connect_Timeout * 1000, DocumentLoadCompleted)
             DeleteTemporaryInternetFilesAfterNavigate()
 
@@ -443,7 +443,7 @@ Partial Public Class Form10
                     ' this reload never runs and the Loop Until condition is already true.
                     If i <= 1 And InStr(1, WebBrowser19.DocumentTitle, "FINISH:") = 0 Then
                         DocumentLoadCompleted = False
-                        WebBrowser19.Navigate(HTTP_Prefix & EGAT_PPAD_ServerURL & URL12)
+                        WebBrowser19.Navigate(HTTP_Prefix & ALVIVIA_PPAD_ServerURL & URL12)
                         Wait((EIM_Connect_Timeout + (i - 1) * EIM_IncrementalStep) * 1000, DocumentLoadCompleted)
                     End If
 

@@ -475,7 +475,7 @@ v_Err:
         Form1.ToolStripStatusLabel3.ForeColor = Color.Yellow
         Form1.ToolStripStatusLabel3.Text = "สถานะดำเนินการ: ตรวจสอบข้อมูลและสถานะการเชื่อมต่อ"
 
-        iErr = iErr + Form1.CheckErrorInput(TextBox1.Text, True)
+        iErr = iErr + Form8.CheckErrorInput(TextBox1.Text, True)
 
         '---
         sTemp = ""
@@ -501,7 +501,7 @@ v_Err:
 
             'Load Web URL35
             DocumentLoadCompleted = False
-            WebBrowser1.Navigate(HTTP_Prefix & ALVIVIA_EVLABEX_ServerURL & URL35)
+            WebBrowser1.Navigate(HTTP_Prefix & ALVIVIA_PPAD_ServerURL & URL35)
             Wait(EIM_Connect_Timeout * 1000, DocumentLoadCompleted)
 
             'Clear Cache
@@ -588,7 +588,7 @@ v_Err:
                     If iRetry <= EIM_RetryConnection And InStr(1, WebBrowser1.DocumentTitle, "FINISH:") = 0 Then
                         'Load Web URL35
                         DocumentLoadCompleted = False
-                        WebBrowser1.Navigate(HTTP_Prefix & ALVIVIA_EVLABEX_ServerURL & URL35)
+                        WebBrowser1.Navigate(HTTP_Prefix & ALVIVIA_PPAD_ServerURL & URL35)
                         Wait((EIM_Connect_Timeout + ((iRetry - 1) * EIM_IncrementalStep)) * 1000, DocumentLoadCompleted)
                     End If
 
@@ -877,15 +877,15 @@ v_Err:
         Form1.ToolStripStatusLabel3.ForeColor = Color.Yellow
         Form1.ToolStripStatusLabel3.Text = "สถานะดำเนินการ: ตรวจสอบข้อมูลและสถานะการเชื่อมต่อ"
 
-        iErr = iErr + Form1.CheckErrorInput(Label7.Text, True)
-        iErr = iErr + Form1.CheckErrorInput(Label15.Text, True)
+        iErr = iErr + Form8.CheckErrorInput(Label7.Text, True)
+        iErr = iErr + Form8.CheckErrorInput(Label15.Text, True)
 
         If iErr = 0 Then
             '-----------------
 
             'Load Web URL26_XX
             DocumentLoadCompleted = False
-            WebBrowser19.Navigate(HTTP_Prefix & ALVIVIA_EVLABEX_ServerURL & URL26_XX)
+            WebBrowser19.Navigate(HTTP_Prefix & ALVIVIA_PPAD_ServerURL & URL26_XX)
             Wait(EIM_Connect_Timeout * 1000, DocumentLoadCompleted)
 
             'Clear Cache
@@ -963,7 +963,7 @@ v_Err:
                     If iRetry <= 1 And InStr(1, WebBrowser19.DocumentTitle, "FINISH:") = 0 Then
                         'Load Web URL12
                         DocumentLoadCompleted = False
-                        WebBrowser19.Navigate(HTTP_Prefix & ALVIVIA_EVLABEX_ServerURL & URL12)
+                        WebBrowser19.Navigate(HTTP_Prefix & ALVIVIA_PPAD_ServerURL & URL12)
                         Wait((EIM_Connect_Timeout + ((iRetry - 1) * EIM_IncrementalStep)) * 1000, DocumentLoadCompleted)
                     End If
 

@@ -21,8 +21,8 @@ Public Class Form2
         Form1.ToolStripStatusLabel3.ForeColor = Color.Yellow : Form1.ToolStripStatusLabel3.Text = "สถานะดำเนินการ: ตรวจสอบข้อมูลและสถานะการเชื่อมต่อ"
         If Len(ComboBox1.Text) = 6 And IsNumeric(ComboBox1.Text) Then
         Else
-            ErrNo = ErrNo + Form1.CheckErrorInput(ComboBox1.Text, True)
-            ErrNo = ErrNo + Form1.CheckErrorInput(TextBox4.Text, True)
+            ErrNo = ErrNo + Form8.CheckErrorInput(ComboBox1.Text, True)
+            ErrNo = ErrNo + Form8.CheckErrorInput(TextBox4.Text, True)
         End If
         If ErrNo <> 0 Then MsgBox("ข้อกำหนดข้อมูล: ห้ามวรรค, ห้ามแท็ป และห้ามอักขระ \|^", MsgBoxStyle.Exclamation, "คำเตือน: ไม่สามารถดำเนินการต่อได้!") : GoTo Exit_the_Sub
         DocumentLoadCompleted = False : Me.WebBrowser3.Navigate(HTTP_Prefix & ALVIVIA_PPAD_ServerURL & URL30)

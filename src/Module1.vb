@@ -242,6 +242,10 @@ Module Module1
     End Function
 
     Sub Main()
+        If Environment.GetEnvironmentVariable("MONO_BROWSER_ENGINE") Is Nothing Then Environment.SetEnvironmentVariable("MONO_BROWSER_ENGINE", "webkit")
+        ReadSystemTxt()
+        ALVIVIA_PPAD_ServerURL = ALVIVIA_PPAD_ServerURL_1
+        Application.Run(Form1)
     End Sub
 
     ''' <summary>
