@@ -317,6 +317,7 @@ Partial Class Form1
         '
         'ComboBox18
         '
+        Me.ComboBox18.Items.AddRange(New Object() {"ไฟฟ้า", "กองทุน"})
         Me.ComboBox18.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboBox18.Location = New System.Drawing.Point(136, 64)
         Me.ComboBox18.Name = "ComboBox18"
@@ -333,6 +334,7 @@ Partial Class Form1
         '
         'ComboBox14
         '
+        Me.ComboBox14.Items.AddRange(New Object() {"ใบแจ้งหนี้", "ใบเพิ่มหนี้", "ใบลดหนี้"})
         Me.ComboBox14.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboBox14.Location = New System.Drawing.Point(136, 92)
         Me.ComboBox14.Name = "ComboBox14"
@@ -396,10 +398,12 @@ Partial Class Form1
         '
         'ComboBox30
         '
+        Me.ComboBox30.Items.AddRange(New Object() {"บาท", "USD"})
         Me.ComboBox30.Location = New System.Drawing.Point(344, 148)
         Me.ComboBox30.Name = "ComboBox30"
         Me.ComboBox30.Size = New System.Drawing.Size(100, 21)
         Me.ComboBox30.TabIndex = 33
+        Me.ComboBox30.Text = "บาท"
         '
         'Button49
         '
@@ -434,6 +438,7 @@ Partial Class Form1
         '
         'ComboBox17
         '
+        Me.ComboBox17.Items.AddRange(New Object() {"0", "7"})
         Me.ComboBox17.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboBox17.Location = New System.Drawing.Point(136, 204)
         Me.ComboBox17.Name = "ComboBox17"

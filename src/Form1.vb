@@ -61,7 +61,7 @@ Public Class Form1
     End Sub
 
     Public Sub CreatingTransaction(ByVal TransactionText As String)
-        SubmitPage(URL08, "UserName", TextBox3.Text, "TransactionText", TransactionText)
+        SubmitPage(URL08, "UserName", TextBox3.Text, "TransactionDetails", TransactionText)
     End Sub
 
     ''' <summary>
@@ -109,10 +109,138 @@ Public Class Form1
         TextBox2.Text = inString(SelectedUserText, "|", 6)
         If InStr(1, TextBox2.Text, "SPPX") > 0 Then user_public = "SPPX"
 
+        Button22.Enabled = InStr(1, TextBox2.Text, "[ADMIN]") > 0
+
         TargetURL = URL20 & "|OTHER-AGREEMENT"
-        Form6.ShowDialog()
+        Form6.ShowDialog() : Form6.Dispose()
         TargetURL = URL00 & "|START"
-        Form6.ShowDialog()
+        Form6.ShowDialog() : Form6.Dispose()
+
+        For Each FF As String In GetTextLines(URL13)
+            ComboBox26.Items.Add(FF) : ComboBox16.Items.Add(FF)
+        Next
+        For Each FF As String In GetTextLines(URL03_EN)
+            ComboBox27.Items.Add(inString(FF, vbTab, 1))
+            ListBox1.Items.Add(inString(FF, vbTab, 1) & vbTab & inString(FF, vbTab, 2))
+            ComboBox15.Items.Add(FF)
+        Next
+        LoadDocuments()
+        LoadReports()
+    End Sub
+
+    ''' <summary>
+    ''' The lines of a plain text page of the server, or of the page just answered when URL is "".
+    ''' </summary>
+    Private Function GetTextLines(ByVal URL As String) As String()
+        If URL <> "" Then
+            DocumentLoadCompleted = False
+            WebBrowser1.Navigate(HTTP_Prefix & ALVIVIA_PPAD_ServerURL & URL)
+            Wait(EIM_Connect_Timeout * 1000, DocumentLoadCompleted)
+        End If
+        Return WebBrowser1.DocumentText.Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries)
+    End Function
+
+    ''' <summary>
+    ''' The records of a list answer: each line holding "^" is one record.
+    ''' </summary>
+    Private Function GetRecords(ByVal URL As String, ByVal ParamArray IdValue() As String) As String()
+        If InStr(1, SubmitPage(URL, IdValue), "FINISH:") = 0 Then Return New String() {}
+        Return GetTextLines("").Where(Function(FF) InStr(1, FF, "^") > 0).ToArray()
+    End Function
+
+    ''' <summary>
+    ''' Fills ListView1 from URL21, one row per document; row i keeps "i^record" in its Tag, the
+    ''' DocDetails that Form5 and Form8 read.
+    ''' </summary>
+    Private Sub LoadDocuments()
+        ListView1.Items.Clear()
+        For Each Record As String In GetRecords(URL21, "YearMonth", "*", "VendorSymbol", "*")
+            Dim Details As String = (ListView1.Items.Count + 1) & "^" & Record
+            Dim Row As New ListViewItem(inString(Details, "^", 1))
+            For Each Field As Integer In {2, 3, 4, 5, 6, 7, 8, 9, 19, 21, 22, 23, 25}
+                Row.SubItems.Add(inString(Details, "^", Field))
+            Next
+            Row.Tag = Details
+            ListView1.Items.Add(Row)
+        Next
+        Button21.BackColor = SystemColors.Control
+    End Sub
+
+    ''' <summary>
+    ''' Fills ListView2 from URL34 with the columns that Form11 and Form13 read; row i keeps
+    ''' "i^record", the DocDetails of Form11.
+    ''' </summary>
+    Private Sub LoadReports()
+        ListView2.Items.Clear()
+        For Each Record As String In GetRecords(URL34, "SPPSymbol", "*", "YearMonth", "*")
+            Dim Details As String = (ListView2.Items.Count + 1) & "^" & Record
+            Dim Row As New ListViewItem(inString(Details, "^", 1))
+            Row.SubItems.Add(inString(Details, "^", 6))
+            Row.SubItems.Add(inString(Details, "^", 2))
+            Row.SubItems.Add(IIf(inString(Details, "^", 7) = "1", "PAGE01", "PAGE03"))
+            Row.SubItems.Add(inString(Details, "^", 3))
+            Row.SubItems.Add(inString(inString(Details, "^", 13), ";", 1))
+            Row.SubItems.Add(inString(Details, "^", 14))
+            Row.SubItems.Add(inString(Details, "^", 15))
+            Row.SubItems.Add(inString(inString(Details, "^", 19), ";", 1))
+            Row.SubItems.Add(inString(Details, "^", 20))
+            Row.SubItems.Add(inString(Details, "^", 16))
+            Row.SubItems.Add(inString(Details, "^", 17))
+            Row.Tag = Details
+            ListView2.Items.Add(Row)
+        Next
+    End Sub
+
+    Private Sub Button21_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button21.Click
+        LoadDocuments()
+    End Sub
+
+    Private Sub ListView1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.DoubleClick
+        If ListView1.SelectedItems.Count = 0 Then Exit Sub
+        DocDetails = ListView1.SelectedItems(0).Tag
+        Form5.ShowDialog() : Form5.Dispose()
+    End Sub
+
+    Private Sub Button22_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button22.Click
+        If ListView1.SelectedItems.Count = 0 Then Exit Sub
+        DocDetails = ListView1.SelectedItems(0).Tag
+        Form8.ShowDialog() : Form8.Dispose()
+    End Sub
+
+    Private Sub ComboBox15_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox15.SelectedIndexChanged
+        TextBox50.Text = Replace(inString(ComboBox15.Text, vbTab, 1) & " " & inString(ComboBox15.Text, vbTab, 2) & " " & inString(ComboBox15.Text, vbTab, 3), vbTab, " ") & " : " & inString(ComboBox15.Text, vbTab, 4)
+    End Sub
+
+    Private Sub Button23_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button23.Click
+        Form7.ShowDialog() : Form7.Dispose()
+        If ModifiedApplication = True Then ModifiedTxInvNumber_Previous = ModifiedTxInvNumber
+    End Sub
+
+    Private Sub Button49_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button49.Click
+        TargetURL = HTTP_Prefix & ALVIVIA_PPAD_ServerURL & URL25 & "|CALCULATIONS=" & ComboBox16.Text & "/" & inString(ComboBox15.Text, vbTab, 1) & "[" & ComboBox18.Text & "][" & inString(ComboBox15.Text, vbTab, 4) & "]"
+        Form6.ShowDialog() : Form6.Dispose()
+    End Sub
+
+    Private Sub Button24_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button24.Click, Button25.Click
+        If ListView2.SelectedItems.Count = 0 Then Exit Sub
+        mode_public = IIf(sender Is Button24, "รายละเอียด", "แก้ไข")
+        DocDetails = ListView2.SelectedItems(0).Tag
+        Form11.ShowDialog() : Form11.Dispose()
+    End Sub
+
+    Private Sub Button26_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button26.Click
+        If ListView2.SelectedItems.Count = 0 Then Exit Sub
+        ListView2.SelectedItems(0).Focused = True
+        Form13.ShowDialog() : Form13.Dispose()
+    End Sub
+
+    Private Sub Button27_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button27.Click
+        data_sender = ""
+        Form10.ShowDialog() : Form10.Dispose()
+    End Sub
+
+    Private Sub Button28_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button28.Click
+        LoadReports()
     End Sub
 
     Private Sub Form1_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
