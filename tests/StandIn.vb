@@ -31,6 +31,7 @@ Public Class StandIn
         Dim Port As Integer = CType(Listener.LocalEndpoint, Net.IPEndPoint).Port
         Listener.Stop()
         Server = Process.Start(New ProcessStartInfo("mono", """" & IO.Path.Combine(ServerBin, "server.exe") & """ " & Port & " """ & Data & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        AddHandler Server.OutputDataReceived, Sub(o, ev) Console.WriteLine("SERVER " & ev.Data)
         Server.BeginOutputReadLine()
         Dim Started As New Stopwatch : Started.Start()
         Do

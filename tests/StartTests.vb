@@ -45,7 +45,7 @@ Public Class StartTests
             Assert.Equal("ไม่ได้กำหนด 'รหัสผู้ใช้' และ/หรือ 'รหัสผ่าน'", Ui.Messages(0))
             Assert.Equal("ระบบตรวจไม่พบ 'รหัสผู้ใช้' และ 'รหัสผ่าน' ที่สอดคล้องกัน", Ui.Messages(1))
             Assert.StartsWith("กรุณาอ่านข้อมูลข่าวสาร", Ui.Messages(2))
-            Assert.Equal({"sppa"}, IO.File.ReadAllLines(IO.Path.Combine(EIM_SystemFolder, "Users.txt")))
+            Assert.Equal({"sppa"}, IO.File.ReadAllLines(EIM_SystemFolder & "\Users.txt"))
             Assert.Contains(Server.DataLines("transactions.log"), Function(l) InStr(l, "sppa") > 0 And InStr(l, "Physical Address: " & MacAddress & " ได้อ่านและยอมรับ EULA_") > 0)
             Assert.Contains(Server.DataLines("macs.txt"), Function(l) InStr(l, "sppa") > 0 And InStr(l, MacAddress) > 0)
             Assert.DoesNotContain(Token, String.Join(vbLf, Server.DataLines("tokens.txt")))
@@ -91,6 +91,7 @@ Public Class StartTests
                            Main.Show()
                            Assert.True(Main.Visible)
                            Assert.Equal("", Main.TextBox3.Text)
+                           Main.TabControl1.SelectedTab = Main.TabPage4
                            Main.TextBox11.Text = "127.0.0.1:1" : Main.TextBox12.Text = "127.0.0.1:2"
                            Main.TextBox13.Text = "20" : Main.TextBox14.Text = "3" : Main.TextBox15.Text = "4"
                            Main.Button29.PerformClick()

@@ -33,6 +33,7 @@ Namespace Mono.WebKit
         Private Shared ReadOnly Cookies As New CookieContainer()
         Private host As WF.Control      ' hidden control: its BeginInvoke brings fetched pages to the UI thread
         Private view As WF.TextBox      ' the page's text, filling the WebBrowser control
+        Private wb As WF.WebBrowser     ' the control this engine serves
         Private doc As Doc
         Private nav As Integer          ' navigation counter: a load that is not the latest is dropped
         Private loading As Boolean
@@ -52,7 +53,7 @@ Namespace Mono.WebKit
                 owner.Controls.Add(view)
                 ' Mono's WebBrowser.DocumentTitle/DocumentType read a field that only the Document
                 ' property fills: fill it before the application's DocumentCompleted handlers run.
-                Dim wb = TryCast(owner, WF.WebBrowser)
+                wb = TryCast(owner, WF.WebBrowser)
                 If wb IsNot Nothing Then AddHandler wb.DocumentCompleted, Sub(s, e) Touch(wb.Document)
             End If
             Return True
@@ -81,9 +82,12 @@ Namespace Mono.WebKit
         End Sub
 
         ' Mono's WebBrowser.Refresh, which every change of Enabled runs (so each modal dialog, even a
-        ' MsgBox, twice), drops its Document: give the same one back at once, with its changes.
+        ' MsgBox, twice), drops its Document. IE keeps the page and raises no event: mark the same
+        ' page, with its changes, ready again.
         Public Sub Reload(option1 As ReloadOption) Implements INavigation.Reload
-            If Not closed AndAlso Not loading AndAlso doc IsNot Nothing Then RaiseEvent LoadFinished(Me, New LoadFinishedEventArgs(doc.Url))
+            If closed OrElse loading OrElse doc Is Nothing OrElse wb Is Nothing Then Return
+            GetType(WF.WebBrowserBase).GetField("documentReady", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(wb, True)
+            Touch(wb.Document)
         End Sub
 
         Private Sub Start(url As String, body As Byte(), type As String)
@@ -139,6 +143,9 @@ Namespace Mono.WebKit
             If closed OrElse id <> nav Then Return
             doc = d : loading = False
             If view IsNot Nothing AndAlso Not view.IsDisposed Then view.Text = d.Text
+            ' The designer's empty Url: IE loads it only once the form is shown, so a form that is
+            ' only created (as Form8 is for its CheckErrorInput) raises nothing for it.
+            If d.Url = "about:blank" Then Return
             RaiseEvent LoadFinished(Me, New LoadFinishedEventArgs(d.Url))
         End Sub
 
