@@ -81,7 +81,7 @@ Public Class Form12
         text_public = ""
         For itmp = 1 To iCount
             mtmp = inString(sRet, ";", itmp) & ";"
-            If mtmp <> "" Then
+            If mtmp <> ";" Then
                 ' Each entry must end ",;", as in "01,08.00,01,09.15,Main,ปรับแต่ง,;".
                 If Mid(mtmp, Len(mtmp) - 1) <> ",;" Then
                     serr = "รูปแบบไม่ถูกต้อง"

@@ -39,7 +39,7 @@ Public Class FormRulesTests
             Dim f = Forms.Form12
             f.Show()
             Assert.Equal(idoc_public.Replace(";", ";" & vbNewLine), f.TextBox1.Text)
-            f.TextBox1.Text &= "01,23:45,02,00:00,UMMs,อื่นๆ,;"
+            f.TextBox1.Text &= "01,23:45,02,00:00,UMMs,อื่นๆ,;;"
             f.Button4.PerformClick()
             Assert.Equal(idoc_public & "01,23:45,02,00:00,UMMs,อื่นๆ,;", text_public)
             Assert.True(f.IsDisposed)
