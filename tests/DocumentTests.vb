@@ -1,0 +1,94 @@
+Imports System.Text.RegularExpressions
+Imports EIM
+Imports EIM.Module1
+
+''' <summary>
+''' The document jobs as Form1 joins them, against the server and browser-engine stand-ins:
+''' Form5 (details, cheque check, acknowledgement, attachments, notes), Form8 (editing), Form7
+''' (checked tax number) and Form6 (payment calculation); then the rules they rest on.
+''' </summary>
+<Collection("UI")>
+Public Class DocumentTests
+    Private Const Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+    Private Shared ReadOnly Y As Color = Color.Yellow, S As Color = Color.Silver
+
+    ''' <summary>A user's double-click on a row of the list.</summary>
+    Private Shared Sub DoubleClick(ByVal List As ListView)
+        GetType(Control).GetMethod("OnDoubleClick", Flags).Invoke(List, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>
+    ''' Double-clicks Form1's row; Body gets the Form5 it opens once the cheque check and the
+    ''' disclaimers have loaded. A timer waits for them, so Form5's own loads are never held up.
+    ''' </summary>
+    Private Shared Sub OpenForm5(ByVal Main As Form1, ByVal Row As Integer, ByVal Body As Action(Of Form5))
+        Ui.OnForm("Form5", Sub(f)
+                               Dim Details As Form5 = f
+                               Dim Tick As New Timer With {.Interval = 100}
+                               AddHandler Tick.Tick, Sub()
+                                                         If Details.WebBrowser3.Url IsNot Nothing AndAlso Details.WebBrowser3.Url.AbsolutePath = URL23_DX AndAlso Details.WebBrowser3.ReadyState = WebBrowserReadyState.Complete Then
+                                                             Tick.Dispose()
+                                                             Body(Details)
+                                                         End If
+                                                     End Sub
+                               Tick.Start()
+                           End Sub)
+        Main.ListView1.Items(Row).Selected = True
+        DoubleClick(Main.ListView1)
+    End Sub
+
+    ''' <summary>The stage labels [1] to [5] of Form5.</summary>
+    Private Shared Function Stages(ByVal f As Form5) As Color()
+        Return {f.Label2.BackColor, f.Label3.BackColor, f.Label4.BackColor, f.Label16.BackColor, f.Label5.BackColor}
+    End Function
+
+    ''' <summary>The server's stored record of a document (online code), field n at n - 2.</summary>
+    Private Shared Function Record(ByVal Server As StandIn, ByVal OnlineCode As String) As String()
+        Return Server.DataLines("documents.txt").Select(Function(l) l.Split("^"c)).First(Function(r) r.Length > 16 AndAlso r(16) = OnlineCode)
+    End Function
+
+    ''' <summary>Answers the unnamed dialogs: an InputBox gets Typed (or the number its prompt shows), a file dialog gets Path.</summary>
+    Private Shared Sub AnswerDialogs(ByVal Typed As String, Optional ByVal Path As String = "")
+        Ui.OnForm("", Sub(b)
+                          If b.GetType().Name = "DialogForm" Then
+                              b.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = Path
+                          Else
+                              Dim Prompt As String = b.Controls.OfType(Of Label)().First().Text
+                              b.Controls.OfType(Of TextBox)().First().Text = If(Typed = "", Prompt.Substring(Prompt.Length - 4), Typed)
+                          End If
+                          CType(b.AcceptButton, Button).PerformClick()
+                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Form5ShowsTheVerdictChecksThePaymentAndAcknowledgesOnClose()
+        Using Server As New StandIn()
+            Ui.Run(Sub()
+                       Dim Main As Form1 = StartTests.StartForm1("sppa", "sppa1234")
+                       Assert.Equal({"2569-11", "2569-12"}, Main.ListView1.Items.Cast(Of ListViewItem).Select(Function(r) r.SubItems(1).Text))
+                       Dim Seen As Object() = Nothing
+                       OpenForm5(Main, 0, Sub(f)
+                                              Seen = {f.Text, f.TextBox5.Text, f.TextBox2.Text, f.ListView1.Items(18).SubItems(1).Text, Stages(f)}
+                                              f.Close()
+                                          End Sub)
+                       Assert.Equal({"รายละเอียด #1", "OK", "ข้อมูลครบถ้วนถูกต้อง", "5/5"}, Seen.Take(4))
+                       Assert.Equal({Y, Y, Y, Y, Y}, Seen(4))
+
+                       Dim Stored As String() = Record(Server, "OL691100001")
+                       Assert.Equal("5/5", Stored(19))
+                       Assert.Matches("^\d\d/\d\d/\d{4} \d\d:\d\d:\d\d by sppa$", Stored(23))
+                       Assert.Equal("-", Stored(26))
+                       Assert.Equal(Format(Now, "dd/MM/yy"), Main.ListView1.Items(0).SubItems(13).Text)
+                       Assert.Equal({Color.LightPink, Color.LightPink}, {Main.ListView1.Items(0).BackColor, Main.Button21.BackColor})
+                       Assert.NotEqual(Color.LightPink, Main.ListView1.Items(1).BackColor)
+
+                       Main.Button21.PerformClick()
+                       Assert.Equal({"5/5", Stored(23)}, {Main.ListView1.Items(0).SubItems(10).Text, Main.ListView1.Items(0).SubItems(13).Text})
+                       Assert.NotEqual(Color.LightPink, Main.ListView1.Items(0).BackColor)
+                       Assert.Equal(SystemColors.Control, Main.Button21.BackColor)
+                       Main.Close()
+                   End Sub)
+            Assert.Equal("FINISH: แก้ไขเอกสาร OL691100001 เรียบร้อย 3 รายการ", Ui.Messages.Last())
+        End Using
+    End Sub
+End Class
