@@ -91,4 +91,64 @@ Public Class DocumentTests
             Assert.Equal("FINISH: แก้ไขเอกสาร OL691100001 เรียบร้อย 3 รายการ", Ui.Messages.Last())
         End Using
     End Sub
+
+    <Fact>
+    Public Sub Form5UploadsAnAttachmentAndShowsItThroughForm6()
+        Using Server As New StandIn()
+            Dim Upload As String = IO.Path.Combine(Server.Folder, "หนังสือนำส่ง.pdf")
+            IO.File.WriteAllText(Upload, "%PDF-1.4 EIM")
+            Dim Name As String = "", Listed As String = ""
+            Ui.Run(Sub()
+                       Dim Main As Form1 = StartTests.StartForm1("sppa", "sppa1234")
+                       AnswerDialogs("", Upload)
+                       Ui.OnForm("Form6", Sub(f)
+                                              Listed = CType(f, Form6).WebBrowser1.DocumentText
+                                              f.Close()
+                                          End Sub)
+                       OpenForm5(Main, 0, Sub(f)
+                                              f.Button35.PerformClick()
+                                              Name = f.ListView1.Items(15).SubItems(1).Text
+                                              f.ListView1.Items(15).Focused = True
+                                              DoubleClick(f.ListView1)
+                                              For i As Integer = 1 To 50
+                                                  If Listed <> "" Then Exit For
+                                                  Ui.Pump(100)
+                                              Next
+                                              f.Close()
+                                          End Sub)
+                       Main.Close()
+                   End Sub)
+            Assert.Matches("^SPPA_\d{14}_\d{4}\.pdf$", Name)
+            Assert.Contains("FINISH: นำเข้าสิ่งแนบ สำเร็จ ชื่อไฟล์ ที่ จัดเก็บ คือ " & Name & " (12 ไบต์)", Ui.Messages)
+            Assert.Contains(Name & vbCrLf & vbCrLf & "ต้องการเปิดเอกสารหรือไม่?", Ui.Messages)
+            Assert.Contains(">" & Name & "</a> (12 ไบต์)", Listed)
+            Dim Link As String = Regex.Match(Listed, "href=""([^""]*)""").Groups(1).Value
+            Assert.Equal(URL27 & "/2569-11/SPPA/" & Name, Link)
+            Using Client As New Net.WebClient
+                Assert.Equal(IO.File.ReadAllBytes(Upload), Client.DownloadData(HTTP_Prefix & ALVIVIA_PPAD_ServerURL & Link))
+            End Using
+            Assert.Equal(Name, Record(Server, "OL691100001")(26))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Form5ShowsTheServersDisclaimersAndTheControlCode()
+        Using Server As New StandIn()
+            IO.File.WriteAllLines(IO.Path.Combine(Server.Data, "disclaimers.txt"), {"[1] ยอดตามใบแจ้งหนี้", "[2] หักภาษี ณ ที่จ่าย"})
+            Ui.Run(Sub()
+                       Dim Main As Form1 = StartTests.StartForm1("sppa", "sppa1234")
+                       OpenForm5(Main, 0, Sub(f)
+                                              GetType(LinkLabel).GetMethod("OnLinkClicked", Flags).Invoke(f.LinkLabel1, {New LinkLabelLinkClickedEventArgs(f.LinkLabel1.Links(0))})
+                                              f.Button1.PerformClick()
+                                              f.Close()
+                                          End Sub)
+                       Main.Close()
+                   End Sub)
+            Dim Hash As String
+            Using Md5 = Security.Cryptography.MD5.Create()
+                Hash = String.Concat(Md5.ComputeHash(Text.Encoding.UTF8.GetBytes("[2569-11][SPPA][INV6911-001[0105551000451]][05/11/2569][1250000][OL691100001]")).Select(Function(b) b.ToString("x2")))
+            End Using
+            Assert.Equal({"[1] ยอดตามใบแจ้งหนี้" & vbCrLf & "[2] หักภาษี ณ ที่จ่าย" & vbCrLf, "รหัสจากฐานข้อมูล : " & Hash}, Ui.Messages.Skip(1).Take(2))
+        End Using
+    End Sub
 End Class
