@@ -84,6 +84,7 @@ Public Class Form1
         TextBox13.Text = EIM_Connect_Timeout * 1 - EIM_IncrementalStep * 1
         TextBox14.Text = EIM_RetryConnection
         TextBox15.Text = EIM_IncrementalStep
+        TextBox53.Text = Format(DateTimePicker1.Value, "dd/MM/yyyy")
         For Each Adapter As System.Net.NetworkInformation.NetworkInterface In System.Net.NetworkInformation.NetworkInterface.GetAllNetworkInterfaces()
             If MacAddress = "" And Adapter.NetworkInterfaceType <> System.Net.NetworkInformation.NetworkInterfaceType.Loopback Then MacAddress = Adapter.GetPhysicalAddress().ToString()
         Next
