@@ -151,4 +151,108 @@ Public Class DocumentTests
             Assert.Equal({"[1] ยอดตามใบแจ้งหนี้" & vbCrLf & "[2] หักภาษี ณ ที่จ่าย" & vbCrLf, "รหัสจากฐานข้อมูล : " & Hash}, Ui.Messages.Skip(1).Take(2))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub Form8SavesAnEditAndRefusesANonNumericCheckedAmount()
+        Using Server As New StandIn()
+            Dim Before As String() = Nothing, Title As String = ""
+            Ui.Run(Sub()
+                       Dim Main As Form1 = StartTests.StartForm1("admin", "admin1234")
+                       Assert.Equal(4, Main.ListView1.Items.Count)
+                       AnswerDialogs("YES")
+                       Ui.OnForm("Form8", Sub(f)
+                                              Dim Editing As Form8 = f
+                                              Title = Editing.Text
+                                              Editing.Button1.PerformClick()
+                                              Before = Server.DataLines("documents.txt")
+                                              Editing.TextBox20.Text = "3/5"
+                                              Editing.TextBox21.Text = "1305000.5"
+                                              Editing.TextBox22.Text = "[ถูกต้อง] ผลตรวจสอบ:ตรวจแล้ว"
+                                              Editing.Button1.PerformClick()
+                                          End Sub)
+                       Main.ListView1.Items(1).Selected = True
+                       Main.Button22.PerformClick()
+                       Assert.Equal({Color.LightPink, Color.LightPink}, {Main.ListView1.Items(1).BackColor, Main.Button21.BackColor})
+                       Assert.NotEqual(Color.LightPink, Main.ListView1.Items(0).BackColor)
+                       Main.Close()
+                   End Sub)
+            Assert.Equal("แก้ไขข้อมูล #2", Title)
+            Assert.Equal(IO.File.ReadAllLines(IO.Path.Combine(StandIn.Top, "stubs", "server", "data", "documents.txt")), Before)
+            Assert.Equal({"'จำนวนเงินที่ตรวจได้' ต้องเป็นตัวเลข", "คุณแน่ใจหรือไม่?", "FINISH: แก้ไขเอกสาร OL691200002 เรียบร้อย 8 รายการ"}, Ui.Messages.Skip(1))
+            Assert.Equal({"3/5", "1,305,000.50", "[ถูกต้อง] ผลตรวจสอบ:ตรวจแล้ว"}, Record(Server, "OL691200002").Skip(19).Take(3))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Form7KeepsTheAcceptedTaxNumberForItsRecall()
+        Dim Saved As Object() = {ModifiedApplication, ModifiedTxInvNumber, ModifiedInvoiceDate, ModifiedTxInvNumber_Previous}
+        Try
+            Using Server As New StandIn()
+                Ui.Run(Sub()
+                           Dim Main As Form1 = StartTests.StartForm1("sppa", "sppa1234")
+                           Main.TabControl1.SelectedTab = Main.TabPage2
+                           Main.ComboBox14.SelectedIndex = 0
+                           Main.ComboBox15.SelectedIndex = 0
+                           Assert.Equal("SPPA บริษัท สยามเพาเวอร์ จำกัด 310045 : SPP Non firm", Main.TextBox50.Text)
+                           Ui.OnForm("Form7", Sub(f)
+                                                  Dim Checking As Form7 = f
+                                                  Checking.TextBox52.Text = "INV6912-004"
+                                                  Checking.RadioButton2.Checked = True
+                                                  Checking.Button7.PerformClick()
+                                              End Sub)
+                           Main.Button23.PerformClick()
+                           Assert.Equal("INV6912-004", ModifiedTxInvNumber_Previous)
+                           Assert.Equal("สิ่งแนบ 'รายงานปริมาณพลังงานไฟฟ้าที่ซื้อขายจริงสุทธิฯ (PAGE01)' เป็นเอกสารที่ลงนามแบบอิเล็กทรอนิกส์", Main.TextBox55.Text)
+
+                           ' Recalled, then closed without either button: nothing is taken.
+                           Dim Recalled As String = ""
+                           Ui.OnForm("Form7", Sub(f)
+                                                  CType(f, Form7).Button17.PerformClick()
+                                                  Recalled = CType(f, Form7).TextBox52.Text
+                                                  f.Close()
+                                              End Sub)
+                           Main.Button23.PerformClick()
+                           Assert.Equal("INV6912-004", Recalled)
+                           Assert.False(ModifiedApplication)
+                           Assert.Equal("INV6912-004", ModifiedTxInvNumber_Previous)
+                           Assert.Equal(Format(Main.DateTimePicker1.Value, "dd/MM/yyyy"), ModifiedInvoiceDate)
+                           Main.Close()
+                       End Sub)
+            End Using
+        Finally
+            ModifiedApplication = Saved(0) : ModifiedTxInvNumber = Saved(1) : ModifiedInvoiceDate = Saved(2) : ModifiedTxInvNumber_Previous = Saved(3)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Form6AcceptsTheCalculatedPaymentAndRefusesWithoutEnergyReport()
+        Using Server As New StandIn()
+            Ui.Run(Sub()
+                       Dim Main As Form1 = StartTests.StartForm1("sppa", "sppa1234")
+                       Main.TabControl1.SelectedTab = Main.TabPage2
+                       Main.ComboBox15.SelectedIndex = 0
+                       Main.ComboBox18.SelectedIndex = 0
+                       Main.ComboBox16.SelectedItem = "2569-12"
+                       Ui.OnForm("Form6", Sub(f)
+                                              CType(f, Form6).Button1.PerformClick()
+                                              f.Close()
+                                          End Sub)
+                       Main.Button49.PerformClick()
+                       Assert.Equal("", Main.TextBox54.Text)
+                       Assert.True(Main.Button49.Enabled)
+
+                       Main.ComboBox16.SelectedItem = "2569-11"
+                       Ui.OnForm("Form6", Sub(f) CType(f, Form6).Button1.PerformClick())
+                       Main.Button49.PerformClick()
+                       Assert.Equal(HTTP_Prefix & ALVIVIA_PPAD_ServerURL & URL25 & "|CALCULATIONS=2569-11/SPPA[ไฟฟ้า][SPP Non firm]", TargetURL)
+                       Assert.Equal({"5070484.98", "1523400.125", "บาท", "7"}, {Main.TextBox54.Text, Main.TextBox70.Text, Main.ComboBox30.Text, Main.ComboBox17.Text})
+                       Assert.Equal({"CAL-SPPA-2569-11-0001", "-"}, {Main.REF_CAL_LAST, Main.REF_CAL_PREV})
+                       Assert.False(Main.Button49.Enabled)
+                       Assert.True(Main.TextBox54.ReadOnly)
+                       Main.Close()
+                   End Sub)
+            Dim Ask As String = "ระบบจะไม่ให้แก้ไขค่าในช่อง 'จำนวนเงินค่าสินค้า' อีกต่อไป, คุณแน่ใจหรือไม่?"
+            Assert.Equal({Ask, "คุณยังไม่ได้แจ้งปริมาณพลังงานไฟฟ้าต่อ zenratix. ในระบบ ALVIVIA Web Confirm", Ask, "คุณต้องการกำหนดค่า %VAT เท่ากับ 7 หรือไม่?"}, Ui.Messages.Skip(1))
+        End Using
+    End Sub
 End Class
