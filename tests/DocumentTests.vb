@@ -255,4 +255,132 @@ Public Class DocumentTests
             Assert.Equal({Ask, "คุณยังไม่ได้แจ้งปริมาณพลังงานไฟฟ้าต่อ zenratix. ในระบบ ALVIVIA Web Confirm", Ask, "คุณต้องการกำหนดค่า %VAT เท่ากับ 7 หรือไม่?"}, Ui.Messages.Skip(1))
         End Using
     End Sub
+
+    ' ---- the rules the jobs rest on
+
+    <Fact>
+    Public Sub ChequeStageFollowsTheServersAnswerAndAdministratorsAcknowledgeNothing()
+        Using Server As New StandIn()
+            Dim Unpaid As Object() = Nothing, Paid As Object() = Nothing, NotChecked As Object() = Nothing
+            Ui.Run(Sub()
+                       Dim Main As Form1 = StartTests.StartForm1("admin", "admin1234")
+                       OpenForm5(Main, 2, Sub(f)
+                                              Unpaid = {f.TextBox5.Text, f.TextBox5.BackColor, f.ListView1.Items(18).SubItems(1).Text, Stages(f)}
+                                              Dim Payments As String = IO.Path.Combine(Server.Data, "payments.txt")
+                                              IO.File.WriteAllText(Payments, IO.File.ReadAllText(Payments).Replace("22/11/2569|-|-", "22/11/2569|30/11/2569|CHQ0012400"))
+                                              f.Button30.PerformClick()
+                                              Paid = {f.TextBox6.Text, f.ListView1.Items(18).SubItems(1).Text, Stages(f)}
+                                              f.Close()
+                                          End Sub)
+                       ' No checked amount: the check is sent without the invoice and changes nothing.
+                       OpenForm5(Main, 1, Sub(f)
+                                              NotChecked = {f.TextBox5.Text, f.ListView1.Items(18).SubItems(1).Text, Stages(f)}
+                                              f.Close()
+                                          End Sub)
+                       Assert.All(Main.ListView1.Items.Cast(Of ListViewItem), Sub(r) Assert.NotEqual(Color.LightPink, r.BackColor))
+                       Main.Close()
+                   End Sub)
+            Assert.Equal({"ต้องลดหนี้ 20,000.00 บาท (ไม่รวม VAT)", Color.LightYellow, "4/5"}, Unpaid.Take(3))
+            Assert.Equal({Y, Y, Y, Y, S}, Unpaid(3))
+            Assert.Equal({vbCrLf & "FINISH: จ่ายเงินแล้ว เมื่อ 30/11/2569 เลขที่เช็ค CHQ0012400", "5/5"}, Paid.Take(2))
+            Assert.Equal({Y, Y, Y, Y, Y}, Paid(2))
+            Assert.Equal({"", "2/5"}, NotChecked.Take(2))
+            Assert.Equal({Y, Y, S, S, S}, NotChecked(2))
+            Assert.Equal(IO.File.ReadAllLines(IO.Path.Combine(StandIn.Top, "stubs", "server", "data", "documents.txt")), Server.DataLines("documents.txt"))
+            Assert.Single(Ui.Messages)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RefusedAcknowledgementLeavesTheRowUnmarked()
+        Using Server As New StandIn()
+            Ui.Run(Sub()
+                       Dim Main As Form1 = StartTests.StartForm1("sppa", "sppa1234")
+                       OpenForm5(Main, 0, Sub(f)
+                                              Dim Documents As String = IO.Path.Combine(Server.Data, "documents.txt")
+                                              IO.File.WriteAllText(Documents, IO.File.ReadAllText(Documents).Replace("OL691100001", "OL691100009"))
+                                              f.Close()
+                                          End Sub)
+                       Assert.Equal("-", Main.ListView1.Items(0).SubItems(13).Text)
+                       Assert.NotEqual(Color.LightPink, Main.ListView1.Items(0).BackColor)
+                       Assert.NotEqual(Color.LightPink, Main.Button21.BackColor)
+                       Main.Close()
+                   End Sub)
+            Assert.Equal("ERROR: ไม่พบเอกสารที่ต้องการแก้ไข!", Ui.Messages.Last())
+            Assert.Equal("3/5", Record(Server, "OL691100009")(19))
+        End Using
+    End Sub
+
+    ''' <summary>Posts a server page as the logged-in user (RandomToken); returns the answer.</summary>
+    Private Shared Function Post(ByVal Path As String, ByVal ParamArray IdValue() As String) As String
+        Using Client As New Net.WebClient With {.Encoding = Text.Encoding.UTF8}
+            Dim Url As String = HTTP_Prefix & ALVIVIA_PPAD_ServerURL & Path
+            Dim Fields As New Specialized.NameValueCollection
+            For Each Input As Match In Regex.Matches(Client.DownloadString(Url), "id=""(FormID|ControlledCode)""[^>]*value=""([^""]*)""")
+                Fields(Input.Groups(1).Value) = Input.Groups(2).Value
+            Next
+            Fields("ApprovedCode") = ApprovedCode(Fields("ControlledCode"))
+            For i As Integer = 0 To IdValue.Length - 2 Step 2
+                Fields(IdValue(i)) = IdValue(i + 1)
+            Next
+            Return Text.Encoding.UTF8.GetString(Client.UploadValues(Url, Fields))
+        End Using
+    End Function
+
+    Private Shared Function Title(ByVal Page As String) As String
+        Return Net.WebUtility.HtmlDecode(Regex.Match(Page, "<title>(.*?)</title>").Groups(1).Value)
+    End Function
+
+    <Fact>
+    Public Sub ServerLetsProducersWriteOnlyTheAcknowledgementOfTheirOwnDocuments()
+        Using Server As New StandIn()
+            Dim Titles As New List(Of String)
+            Ui.Run(Sub()
+                       Dim Main As Form1 = StartTests.StartForm1("sppa", "sppa1234")
+                       Dim Edit = Sub(Document As String(), Items As String, Types As String, Texts As String)
+                                      Titles.Add(Title(Post(URL24, "YearMonth", Document(0), "VendorSymbol", Document(1), "DocType", Document(2), "Product", Document(3),
+                                                            "GrossAmount", Document(4), "OnlineCodeOrALVIVIAReceivedCode", Document(5), "EditingItem", Items, "EditingType", Types, "EditingText", Texts)))
+                                  End Sub
+                       Dim Own As String() = {"2569-11", "SPPA", "ใบแจ้งหนี้", "ไฟฟ้า", "1250000.00", "R-2569-0101"}
+                       Edit(Own, "17", "R", "1,250,000.00")
+                       Edit(Own, "16^20", "R^R", "5/5")
+                       Edit(Own, "16", "A", "5/5")
+                       Edit({"2569-11", "SPPB", "ใบแจ้งหนี้", "กองทุน", "500000", "OL691100003"}, "20", "R", "รับทราบ")
+                       Edit({"2569-11", "SPPA", "ใบแจ้งหนี้", "ไฟฟ้า", "1250000.01", "OL691100001"}, "20", "R", "รับทราบ")
+                       Edit(Own, "20", "R", "รับทราบ")
+                       Main.Close()
+                   End Sub)
+            Assert.Equal({"ERROR: ไม่มีสิทธิแก้ไขรายการที่ 17!", "ERROR: จำนวน EditingItem, EditingType และ EditingText ไม่เท่ากัน!",
+                          "ERROR: EditingType ไม่รองรับ: A!", "ERROR: ไม่มีสิทธิแก้ไขเอกสารของ SPPB!", "ERROR: ไม่พบเอกสารที่ต้องการแก้ไข!",
+                          "FINISH: แก้ไขเอกสาร OL691100001 เรียบร้อย 1 รายการ"}, Titles)
+            Dim Shipped As String() = IO.File.ReadAllLines(IO.Path.Combine(StandIn.Top, "stubs", "server", "data", "documents.txt"))
+            Assert.Equal(Shipped(1).Replace("^-^มีอยู่^sppa^", "^รับทราบ^มีอยู่^sppa^"), Server.DataLines("documents.txt")(1))
+            Assert.Equal(Shipped.Skip(2), Server.DataLines("documents.txt").Skip(2))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ServerCalculatesPaymentFromTheEnergyReportAndChainsItsReferences()
+        Using Server As New StandIn()
+            Dim Pages As New List(Of String)
+            Ui.Run(Sub()
+                       Dim Main As Form1 = StartTests.StartForm1("sppa", "sppa1234")
+                       For Each Target As String In {"2569-11/SPPA[กองทุน][SPP Non firm]", "2569-11/SPPA[กองทุน][SPP Non firm]", "2569-11/SPPA[ไฟฟ้า][SPP Non firm]", "Reject", "2569-11/SPPA[ไฟฟ้า][SPP Non firm]"}
+                           If Target = "Reject" Then
+                               Dim Reports As String = IO.Path.Combine(Server.Data, "reports.txt")
+                               IO.File.WriteAllText(Reports, IO.File.ReadAllText(Reports).Replace("2026-12-02T09:15:00^Accept", "2026-12-02T09:15:00^Reject"))
+                           Else
+                               Pages.Add(Post(URL25, "TargetURL", HTTP_Prefix & ALVIVIA_PPAD_ServerURL & URL25 & "|CALCULATIONS=" & Target))
+                           End If
+                       Next
+                       Main.Close()
+                   End Sub)
+            Dim Values = Function(Page As String) {"TotalEnergy_EWC", "CalEnergy_PK", "CalEnergy_OP", "Payment_Next", "REF_CAL_LAST", "REF_CAL_PREV"}.Select(Function(Id) Regex.Match(Page, "id=""" & Id & """[^>]*value=""([^""]*)""").Groups(1).Value).ToArray()
+            ' Fund: energy x 0.0100 baht; electricity: 45 % peak x 4.2150, the rest x 2.6030; the previous reference is per product.
+            Assert.Equal({"1523400.125", "685530.056", "837870.069", "15234.00", "CAL-SPPA-2569-11-0001", "-"}, Values(Pages(0)))
+            Assert.Equal({"15234.00", "CAL-SPPA-2569-11-0002", "CAL-SPPA-2569-11-0001"}, Values(Pages(1)).Skip(3))
+            Assert.Equal({"5070484.98", "CAL-SPPA-2569-11-0003", "-"}, Values(Pages(2)).Skip(3))
+            Assert.Equal({"N/A", "", "", "", "", "-"}, Values(Pages(3)))
+        End Using
+    End Sub
 End Class
