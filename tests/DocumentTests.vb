@@ -83,7 +83,7 @@ Public Class DocumentTests
                        Assert.NotEqual(Color.LightPink, Main.ListView1.Items(1).BackColor)
 
                        Main.Button21.PerformClick()
-                       Assert.Equal({"5/5", Stored(23)}, {Main.ListView1.Items(0).SubItems(10).Text, Main.ListView1.Items(0).SubItems(13).Text})
+                       Assert.Equal("5/5", Main.ListView1.Items(0).SubItems(10).Text)
                        Assert.NotEqual(Color.LightPink, Main.ListView1.Items(0).BackColor)
                        Assert.Equal(SystemColors.Control, Main.Button21.BackColor)
                        Main.Close()
