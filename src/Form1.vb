@@ -158,9 +158,12 @@ Public Class Form1
         For Each Record As String In GetRecords(URL21, "YearMonth", "*", "VendorSymbol", "*")
             Dim Details As String = (ListView1.Items.Count + 1) & "^" & Record
             Dim Row As New ListViewItem(inString(Details, "^", 1))
-            For Each Field As Integer In {2, 3, 4, 5, 6, 7, 8, 9, 19, 21, 22, 23, 25}
+            For Each Field As Integer In {2, 3, 4, 5, 6, 7, 8, 9, 19, 21, 22, 23}
                 Row.SubItems.Add(inString(Details, "^", Field))
             Next
+            ' Column 13 is the day of the acknowledgement, dd/MM/yy as Form5 writes it there.
+            Dim Acknowledged As String = inString(inString(Details, "^", 25), " ", 1)
+            Row.SubItems.Add(Mid(Acknowledged, 1, 6) & Mid(Acknowledged, 9, 2))
             Row.Tag = Details
             ListView1.Items.Add(Row)
         Next

@@ -84,6 +84,7 @@ Public Class DocumentTests
 
                        Main.Button21.PerformClick()
                        Assert.Equal("5/5", Main.ListView1.Items(0).SubItems(10).Text)
+                       Assert.Equal(Format(Now, "dd/MM/yy"), Main.ListView1.Items(0).SubItems(13).Text)
                        Assert.NotEqual(Color.LightPink, Main.ListView1.Items(0).BackColor)
                        Assert.Equal(SystemColors.Control, Main.Button21.BackColor)
                        Main.Close()
