@@ -1,0 +1,102 @@
+Imports EIM
+Imports EIM.Module1
+
+''' <summary>
+''' The web-confirm jobs as Form1 joins them (tab "ALVIVIA Web Confirm": Button24 details, Button25
+''' editing, Button26 report page, Button27 new report, Button28 reload), against the server and
+''' browser-engine stand-ins, on the reports of the server's data.
+''' </summary>
+<Collection("UI")>
+Public Class WebConfirmTests
+    Private Const Remark12 As String = "ช่วงการซื้อขายตั้งแต่วันที่ 01 เวลา 00.00 น. ถึงวันที่ 31 เวลา 24.00 น."
+
+    ''' <summary>
+    ''' Starts Form1 on its web-confirm tab. Unnamed dialogs get answered: the YES prompt, the
+    ''' upload's four-digit card (the prompt's last four characters) and the file dialog (File).
+    ''' </summary>
+    Private Shared Function Start(ByVal User As String, ByVal Password As String, Optional ByVal File As String = "") As Form1
+        Ui.OnForm("", Sub(b)
+                          Dim Open = b.Controls.OfType(Of Button).FirstOrDefault(Function(x) x.Text = "Open")
+                          If Open IsNot Nothing Then
+                              b.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = File
+                              Open.PerformClick()
+                          Else
+                              Dim Prompt As String = b.Controls.OfType(Of Label).First().Text
+                              b.Controls.OfType(Of TextBox).First().Text = If(Prompt.Contains("YES"), "YES", Right(Prompt, 4))
+                              CType(b.AcceptButton, Button).PerformClick()
+                          End If
+                      End Sub)
+        Dim Main As Form1 = StartTests.StartForm1(User, Password)
+        Main.TabControl1.SelectedTab = Main.TabPage3
+        Return Main
+    End Function
+
+    ''' <summary>Runs a form's private handler, as a click on a link or a text box does.</summary>
+    Private Shared Sub Handler(ByVal f As Form, ByVal Name As String, Optional ByVal e As EventArgs = Nothing)
+        f.GetType().GetMethod(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f, e})
+    End Sub
+
+    Private Shared Function Row(ByVal Main As Form1, ByVal i As Integer) As String()
+        Return Main.ListView2.Items(i).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text).ToArray()
+    End Function
+
+    ''' <summary>The server's stored report: index n is DocDetails field n + 2.</summary>
+    Private Shared Function Stored(ByVal Server As StandIn, ByVal DocNumber As String) As String()
+        Return Server.DataLines("reports.txt").Select(Function(l) l.Split("^"c)).FirstOrDefault(Function(f) f.Length > 1 AndAlso f(1) = DocNumber)
+    End Function
+
+    Private Shared Sub FillPage01(ByVal f As Form10, ByVal Energy As String)
+        f.ComboBox1.Text = "SPPA" : f.ComboBox2.Text = "2569-12" : f.TextBox1.Text = Energy
+    End Sub
+
+    <Fact>
+    Public Sub Form10SendsPage01WithRowAndAttachmentAndPage03()
+        Using Server As New StandIn()
+            Dim Pdf As String = IO.Path.Combine(Server.Folder, "meter.pdf")
+            IO.File.WriteAllText(Pdf, "%PDF-1.4 meter")
+            Dim Attached As String = ""
+            Ui.Run(Sub()
+                       Dim Main As Form1 = Start("sppa", "sppa1234", Pdf)
+                       Assert.Equal({"2569-12", "SPPA", "SPPA" & vbTab & "บริษัท สยามเพาเวอร์ จำกัด"}, {Main.ComboBox26.Items(0), Main.ComboBox27.Items(0), Main.ListBox1.Items(0)})
+                       Assert.Equal({"1", "2569-11", "SPPA", "PAGE01", "WC000001", "สมชาย", "2026-12-02T09:15:00", "Accept", "สมศรี", "2026-12-03T14:00:00", "418203", "905531"}, Row(Main, 0))
+                       Assert.Equal(2, Main.ListView2.Items.Count)
+                       Ui.OnForm("Form10", Sub(f)
+                                               Dim g As Form10 = f
+                                               FillPage01(g, "1400000.25")
+                                               g.ComboBox3.Text = "05" : g.ComboBox4.Text = "08.00" : g.ComboBox5.Text = "05" : g.ComboBox6.Text = "09.15"
+                                               g.TextBox10.Text = "Main" : g.ComboBox9.Text = "ปรับแต่ง"
+                                               g.Button3.PerformClick()
+                                               g.Button35.PerformClick()
+                                               Attached = g.TextBox67.Text
+                                               ' The attachment box lists the stored files (URL25 |OTHER) in Form6.
+                                               Handler(g, "TextBox68_MouseClick")
+                                               Assert.Equal("FINISH: ไฟล์สิ่งแนบ 1 ไฟล์", EIM.My.MyProject.Forms.Form6.WebBrowser1.DocumentTitle)
+                                               EIM.My.MyProject.Forms.Form6.Close()
+                                               g.Button1.PerformClick()
+                                           End Sub)
+                       Main.Button27.PerformClick()
+                       Ui.OnForm("Form10", Sub(f)
+                                               Dim g As Form10 = f
+                                               g.TabControl1.SelectTab(1)
+                                               g.ComboBox14.Text = "SPPA" : g.ComboBox13.Text = "2569-12" : g.TextBox9.Text = "06,13,20,27"
+                                               g.ComboBox12.Text = "10" : g.ComboBox11.Text = "08.00" : g.ComboBox10.Text = "10" : g.ComboBox8.Text = "16.00"
+                                               g.ComboBox15.Text = "M" : g.ComboBox7.Text = "DDTT"
+                                               g.Button5.PerformClick()
+                                               g.Button6.PerformClick()
+                                           End Sub)
+                       Main.Button27.PerformClick()
+                       Main.Button28.PerformClick()
+                       Assert.Equal({"2569-12", "SPPA", "PAGE01", "WC000004"}, Row(Main, 2).Skip(1).Take(4))
+                       Assert.Equal({"2569-12", "SPPA", "PAGE03", "WC000005"}, Row(Main, 3).Skip(1).Take(4))
+                       Main.Close()
+                   End Sub)
+            Assert.StartsWith("SPPA_", Attached)
+            Assert.Equal("%PDF-1.4 meter", IO.File.ReadAllText(IO.Path.Combine(Server.Data, "files" & URL27_WC & "/2569-12/SPPA/" & Attached)))
+            Assert.Contains("FINISH: บันทึกรายงาน PAGE01 เลขที่เอกสาร WC000004 สถานะ Waiting", Ui.Messages)
+            Dim P1 As String() = Stored(Server, "WC000004"), P3 As String() = Stored(Server, "WC000005")
+            Assert.Equal({"PPASPP", "SPPA", "2569-12", "1", "1400000.25", "05,08.00,05,09.15,Main,ปรับแต่ง,;", "-", "-", Remark12, "สมชาย;ผู้จัดการโรงไฟฟ้า"}, P1.Skip(2).Take(10))
+            Assert.Equal({"Waiting", Attached}, {P1(13), P1(20)})
+            Assert.Equal({"3", "-", "-", "06,13,20,27", "10,08.00,10,16.00,M,DDTT,;", Remark12, "Waiting", "-"}, {P3(5), P3(6), P3(7), P3(8), P3(9), P3(10), P3(13), P3(20)})
+        End Using
+    End Sub
+End Class
