@@ -268,10 +268,10 @@ Partial Public Class Form10
                 DataDetails = DataDetails & ComboBox2.Text & "|"
                 DataDetails = DataDetails & "1|"
                 DataDetails = DataDetails & TextBox1.Text & "|"
-                ' This appends items 0 to Count-2. The last item is the blank placeholder and is
-                ' left out. Each row already ends in ",;", so rows join as
-                ' "01,00.00,01,24.00,x,y,;02,...".
-                For k As Integer = 1 To ListBox1.Items.Count - 1
+                ' This appends every item; the blank placeholder adds nothing, and rows that Form12
+                ' or a passed record put in the list come without it. Each row already ends in
+                ' ",;", so rows join as "01,00.00,01,24.00,x,y,;02,...".
+                For k As Integer = 1 To ListBox1.Items.Count
                     DataDetails = DataDetails & ListBox1.Items(k - 1)
                 Next
                 DataDetails = DataDetails & "|"

@@ -99,4 +99,54 @@ Public Class WebConfirmTests
             Assert.Equal({"3", "-", "-", "06,13,20,27", "10,08.00,10,16.00,M,DDTT,;", Remark12, "Waiting", "-"}, {P3(5), P3(6), P3(7), P3(8), P3(9), P3(10), P3(13), P3(20)})
         End Using
     End Sub
+
+    <Fact>
+    Public Sub Form10RefusesAForbiddenCharacterBeforeAnyRequest()
+        Using Server As New StandIn()
+            Ui.Run(Sub()
+                       Dim Main As Form1 = Start("sppa", "sppa1234")
+                       Ui.OnForm("Form10", Sub(f)
+                                               Dim g As Form10 = f
+                                               FillPage01(g, "1400000.25")
+                                               g.TextBox2.Text = "ปรับ'ปรุง"
+                                               g.Button1.PerformClick()
+                                               Assert.True(g.Visible)
+                                               g.Close()
+                                           End Sub)
+                       Main.Button27.PerformClick()
+                       Main.Close()
+                   End Sub)
+            Assert.Equal("ข้อกำหนดข้อมูล: ห้ามวรรค, ห้ามแท็ป และห้ามอักขระ \|^'""""", Ui.Messages(1))
+            Assert.Equal(3, Server.DataLines("reports.txt").Count(Function(l) l.StartsWith("SP")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Form12ReturnsCheckedRowsToForm10AndRefusesABadTime()
+        Using Server As New StandIn()
+            Dim Rows As String = "05,08.00,05,09.15,Main,ปรับแต่ง,;30,23.45,31,00.00,Back,อื่นๆ,;"
+            Ui.Run(Sub()
+                       Dim Main As Form1 = Start("sppa", "sppa1234")
+                       Ui.OnForm("Form12", Sub(f)
+                                               Dim g As Form12 = f
+                                               g.TextBox1.Text = "05,08.00,05,09.10,Main,ปรับแต่ง,;"
+                                               g.Button4.PerformClick()
+                                               Assert.True(g.Visible)
+                                               g.TextBox1.Text = Rows.Replace(";", ";" & vbNewLine)
+                                               g.Button4.PerformClick()
+                                           End Sub)
+                       Ui.OnForm("Form10", Sub(f)
+                                               Dim g As Form10 = f
+                                               FillPage01(g, "1400000.25")
+                                               Handler(g, "LinkLabel3_LinkClicked")
+                                               Assert.Equal({"05,08.00,05,09.15,Main,ปรับแต่ง,;", "30,23.45,31,00.00,Back,อื่นๆ,;"}, g.ListBox1.Items.Cast(Of String))
+                                               g.Button1.PerformClick()
+                                           End Sub)
+                       Main.Button27.PerformClick()
+                       Main.Close()
+                   End Sub)
+            Assert.Equal("ตรวจพบข้อมูล #4 ไม่ถูกต้อง", Ui.Messages(1))
+            Assert.Equal(Rows, Stored(Server, "WC000004")(7))
+        End Using
+    End Sub
 End Class
