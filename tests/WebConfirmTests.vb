@@ -149,4 +149,132 @@ Public Class WebConfirmTests
             Assert.Equal(Rows, Stored(Server, "WC000004")(7))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub Form11SavesAProducerEdit()
+        Using Server As New StandIn()
+            Ui.Run(Sub()
+                       Dim Main As Form1 = Start("sppa", "sppa1234")
+                       Ui.OnForm("Form11", Sub(f)
+                                               Dim g As Form11 = f
+                                               Assert.Equal({"PAGE03", "Waiting", "02,09,16,23,30", "แก้ไข"}, {g.Label10.Text, g.Label11.Text, g.TextBox1.Text, mode_public})
+                                               g.TextBox1.Text = "02,09,16,23" : g.TextBox2.Text = "หยุดวันที่ 30"
+                                               g.Button4.PerformClick()
+                                           End Sub)
+                       Main.ListView2.Items(1).Selected = True
+                       Main.Button25.PerformClick()
+                       Dim Saved As String() = Stored(Server, "WC000002")
+                       Assert.Equal({"2", "2569-11", "SPPA", "PAGE03", "WC000002", "สมชาย", Saved(12), "Waiting", "-", "-", "-", "-"}, Row(Main, 1))
+                       Assert.Equal(Color.Cyan, Main.ListView2.Items(1).BackColor)
+                       Main.Close()
+                   End Sub)
+            Assert.Equal("FINISH: บันทึกเอกสาร WC000002 เรียบร้อย", Ui.Messages.Last())
+            Dim Report As String() = Stored(Server, "WC000002")
+            Assert.Equal({"02,09,16,23", "05,08.00,05,16.00,M,DDTT,;", "หยุดวันที่ 30", "สมชาย;ผู้จัดการโรงไฟฟ้า", "Waiting"}, {Report(8), Report(9), Report(10), Report(11), Report(13)})
+            Assert.EndsWith(" แก้ไข (Waiting) โดย สมชาย;", Report(19))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The reviewer's Accept updates Form1's row; the row keeps its loaded record, so opening it
+    ''' again offers the stale Waiting status, which the server refuses.
+    ''' </summary>
+    <Fact>
+    Public Sub Form11SavesAReviewerAcceptAndTheServerRefusesTheStaleStatus()
+        Using Server As New StandIn()
+            Ui.Run(Sub()
+                       Dim Main As Form1 = Start("somsri", "somsri1234")
+                       Ui.OnForm("Form11", Sub(f)
+                                               Dim g As Form11 = f
+                                               g.Button1.PerformClick()
+                                               g.TextBox4.Text = "ตรวจแล้ว"
+                                               g.Button4.PerformClick()
+                                           End Sub)
+                       Main.ListView2.Items(2).Selected = True
+                       Main.Button25.PerformClick()
+                       Dim Saved As String() = Stored(Server, "WC000003")
+                       Assert.Equal({"Accept", "802115.500", "ตรวจแล้ว", "สมศรี;วิศวกรตรวจสอบ"}, {Saved(13), Saved(6), Saved(16), Saved(17)})
+                       Assert.Equal({"3", "2569-12", "SPPB", "PAGE01", "WC000003", "มานี", "2026-12-10T11:05:00", "Accept", "สมศรี", Saved(18), Saved(14), Saved(15)}, Row(Main, 2))
+                       Assert.Matches("^\d{6}$", Saved(14))
+                       Ui.OnForm("Form11", Sub(f)
+                                               Dim g As Form11 = f
+                                               Assert.Equal("Waiting", g.Label11.Text)
+                                               g.Button2.PerformClick()
+                                               g.Button4.PerformClick()
+                                               Assert.True(g.Visible)
+                                               g.Close()
+                                           End Sub)
+                       Main.Button25.PerformClick()
+                       Assert.Equal("Accept", Row(Main, 2)(7))
+                       Main.Close()
+                   End Sub)
+            Assert.Equal("ERROR: สถานะเอกสารเปลี่ยนเป็น Accept แล้ว!", Ui.Messages.Last())
+            Assert.Equal("Accept", Stored(Server, "WC000003")(13))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Form11MakesANewReportInForm10FromTheRecord()
+        Using Server As New StandIn()
+            Ui.Run(Sub()
+                       Dim Main As Form1 = Start("sppa", "sppa1234")
+                       Ui.OnForm("Form11", Sub(f) CType(f, Form11).Button5.PerformClick())
+                       Ui.OnForm("Form10", Sub(f)
+                                               Dim g As Form10 = f
+                                               Assert.Equal({"SPPA", "2569-11", "1,523,400.125", "01,00.00,01,08.30,M01,ปรับแต่ง,;"}, {g.ComboBox1.Text, g.ComboBox2.Text, g.TextBox1.Text, g.ListBox1.Items(0)})
+                                               Assert.Equal({True, False}, {g.CheckBox1.Checked, g.TabControl1.TabPages(1).Enabled})
+                                               g.Button1.PerformClick()
+                                           End Sub)
+                       Main.ListView2.Items(0).Selected = True
+                       Main.Button25.PerformClick()
+                       Assert.Equal({"Form1"}, Application.OpenForms.Cast(Of Form).Select(Function(f) f.Name))
+                       Main.Close()
+                   End Sub)
+            Dim Report As String() = Stored(Server, "WC000004")
+            Assert.Equal({"SPPA", "2569-11", "1", "1,523,400.125", "01,00.00,01,08.30,M01,ปรับแต่ง,;", "-", "-",
+                          "[[SHOW]]ช่วงการซื้อขายตั้งแต่วันที่ 01 เวลา 00.00 น. ถึงวันที่ 30 เวลา 24.00 น.", "สมชาย;ผู้จัดการโรงไฟฟ้า", "Waiting"}, Report.Skip(3).Take(9).Append(Report(13)))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Accepting makes the page and writes history "2"; the MD5 check reads the page shown. Opening
+    ''' the page again stops where Mono throws (RefreshPage's DomDocument in Load, so no history
+    ''' "3"), yet the form stays and its check still compares; the preview writes "4" and throws.
+    ''' </summary>
+    <Fact>
+    Public Sub Form13AcceptsADecidedReportAndChecksItsMd5()
+        Using Server As New StandIn()
+            Dim Md5Match As String = "รหัสจากฐานข้อมูล : b6aae608c910ac08789fcbbcf58e7ca2" & vbCrLf & "รหัสที่พบในเอกสาร : b6aae608c910ac08789fcbbcf58e7ca2" & vbCrLf & vbCrLf & "[รหัสทั้งสองถูกต้องและตรงกัน]"
+            Dim Open = Sub(Act As Action(Of Form13))
+                           Dim Main As Form1 = Start("somsri", "somsri1234")
+                           Ui.OnForm("Form13", Sub(f)
+                                                   Act(f)
+                                                   f.Close()
+                                               End Sub)
+                           Main.ListView2.Items(0).Selected = True
+                           Main.Button26.PerformClick()
+                           Main.Close()
+                       End Sub
+            Ui.Run(Sub() Open(Sub(g)
+                                  Assert.Equal({"เปิดเอกสาร #1", "ยอมรับ", "EWC"}, {g.Text, g.Button1.Text, g.WebBrowser1.DocumentTitle})
+                                  g.Button1.PerformClick()
+                                  Assert.Equal("ตรวจสอบเอกสาร", g.Button1.Text)
+                                  g.Button1.PerformClick()
+                              End Sub))
+            Assert.Equal({"สร้างเอกสารสำเร็จแล้ว", Md5Match}, Ui.Messages.Skip(1))
+            Dim Page As String = IO.File.ReadAllText(IO.Path.Combine(Server.Data, "files" & URL39 & "/2569-11_SPPA_WC000001-P1.html"))
+            Assert.Contains("<title>EWC 2569-11_SPPA_WC000001-P1</title>", Page)
+            Dim History As String = Folder_DAT_History & "\History.txt"
+            Assert.Matches("^\d\d/\d\d/\d{4} \d\d:\d\d:\d\d\|somsri\|2\|2569-11_SPPA_WC000001\|PAGE01$", IO.File.ReadAllLines(History).Single())
+
+            Dim Stopped = Assert.Throws(Of Exception)(Sub() Ui.Run(Sub() Open(Sub(g)
+                                                                                  Assert.Equal("ตรวจสอบเอกสาร", g.Button1.Text)
+                                                                                  g.Button1.PerformClick()
+                                                                                  Assert.Throws(Of NotImplementedException)(AddressOf g.Button4.PerformClick)
+                                                                              End Sub)))
+            Assert.IsType(Of NotSupportedException)(Stopped.InnerException)
+            Assert.Equal(Md5Match, Ui.Messages.Last())
+            Assert.Equal({"2", "4"}, IO.File.ReadAllLines(History).Select(Function(l) l.Split("|"c)(2)))
+        End Using
+    End Sub
 End Class

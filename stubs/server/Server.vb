@@ -606,7 +606,8 @@ Module Server
         Next
         sb.Append("</table><p>MD5 " & Inp("MD5_String", md) & "</p>")
         File.WriteAllText(FilePath(ReportFiles & "/" & baseName & ".html"), Page("EWC " & baseName, sb.ToString()), U8)
-        Return Fin("ALVIVIA Web Confirm (EWC) สร้างเอกสาร " & baseName & ".html เรียบร้อย", "<p><a href=""" & ReportFiles & "/" & baseName & ".html"">" & baseName & "</a></p>")
+        ' The answer shows the page itself: Form13 reads its first image and MD5_String from it.
+        Return Fin("ALVIVIA Web Confirm (EWC) สร้างเอกสาร " & baseName & ".html เรียบร้อย", sb.ToString() & "<p><a href=""" & ReportFiles & "/" & baseName & ".html"">" & baseName & "</a></p>")
     End Function
 
     ' A 240x48 24-bit bitmap: a navy band on top, then bars drawn from the MD5 hex digits.
