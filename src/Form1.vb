@@ -234,8 +234,12 @@ Public Class Form1
         Form13.ShowDialog() : Form13.Dispose()
     End Sub
 
+    ''' <summary>
+    ''' A new report: no passed record, and no details mode left from Button24, which would make
+    ''' Form10's notepad (Form12) read-only.
+    ''' </summary>
     Private Sub Button27_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button27.Click
-        data_sender = ""
+        data_sender = "" : mode_public = ""
         Form10.ShowDialog() : Form10.Dispose()
     End Sub
 

@@ -31,6 +31,17 @@ Public Class WebConfirmTests
         Return Main
     End Function
 
+    ''' <summary>Acts on a form once shown, and closes it if the action left it open or failed.</summary>
+    Private Shared Sub OnForm(ByVal Name As String, ByVal Act As Action(Of Form))
+        Ui.OnForm(Name, Sub(f)
+                            Try
+                                Act(f)
+                            Finally
+                                If f.Visible Then f.Close()
+                            End Try
+                        End Sub)
+    End Sub
+
     ''' <summary>Runs a form's private handler, as a click on a link or a text box does.</summary>
     Private Shared Sub Handler(ByVal f As Form, ByVal Name As String, Optional ByVal e As EventArgs = Nothing)
         f.GetType().GetMethod(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f, e})
@@ -60,30 +71,30 @@ Public Class WebConfirmTests
                        Assert.Equal({"2569-12", "SPPA", "SPPA" & vbTab & "บริษัท สยามเพาเวอร์ จำกัด"}, {Main.ComboBox26.Items(0), Main.ComboBox27.Items(0), Main.ListBox1.Items(0)})
                        Assert.Equal({"1", "2569-11", "SPPA", "PAGE01", "WC000001", "สมชาย", "2026-12-02T09:15:00", "Accept", "สมศรี", "2026-12-03T14:00:00", "418203", "905531"}, Row(Main, 0))
                        Assert.Equal(2, Main.ListView2.Items.Count)
-                       Ui.OnForm("Form10", Sub(f)
-                                               Dim g As Form10 = f
-                                               FillPage01(g, "1400000.25")
-                                               g.ComboBox3.Text = "05" : g.ComboBox4.Text = "08.00" : g.ComboBox5.Text = "05" : g.ComboBox6.Text = "09.15"
-                                               g.TextBox10.Text = "Main" : g.ComboBox9.Text = "ปรับแต่ง"
-                                               g.Button3.PerformClick()
-                                               g.Button35.PerformClick()
-                                               Attached = g.TextBox67.Text
-                                               ' The attachment box lists the stored files (URL25 |OTHER) in Form6.
-                                               Handler(g, "TextBox68_MouseClick")
-                                               Assert.Equal("FINISH: ไฟล์สิ่งแนบ 1 ไฟล์", EIM.My.MyProject.Forms.Form6.WebBrowser1.DocumentTitle)
-                                               EIM.My.MyProject.Forms.Form6.Close()
-                                               g.Button1.PerformClick()
-                                           End Sub)
+                       OnForm("Form10", Sub(f)
+                                            Dim g As Form10 = f
+                                            FillPage01(g, "1400000.25")
+                                            g.ComboBox3.Text = "05" : g.ComboBox4.Text = "08.00" : g.ComboBox5.Text = "05" : g.ComboBox6.Text = "09.15"
+                                            g.TextBox10.Text = "Main" : g.ComboBox9.Text = "ปรับแต่ง"
+                                            g.Button3.PerformClick()
+                                            g.Button35.PerformClick()
+                                            Attached = g.TextBox67.Text
+                                            ' The attachment box lists the stored files (URL25 |OTHER) in Form6.
+                                            Handler(g, "TextBox68_MouseClick")
+                                            Assert.Equal("FINISH: ไฟล์สิ่งแนบ 1 ไฟล์", EIM.My.MyProject.Forms.Form6.WebBrowser1.DocumentTitle)
+                                            EIM.My.MyProject.Forms.Form6.Close()
+                                            g.Button1.PerformClick()
+                                        End Sub)
                        Main.Button27.PerformClick()
-                       Ui.OnForm("Form10", Sub(f)
-                                               Dim g As Form10 = f
-                                               g.TabControl1.SelectTab(1)
-                                               g.ComboBox14.Text = "SPPA" : g.ComboBox13.Text = "2569-12" : g.TextBox9.Text = "06,13,20,27"
-                                               g.ComboBox12.Text = "10" : g.ComboBox11.Text = "08.00" : g.ComboBox10.Text = "10" : g.ComboBox8.Text = "16.00"
-                                               g.ComboBox15.Text = "M" : g.ComboBox7.Text = "DDTT"
-                                               g.Button5.PerformClick()
-                                               g.Button6.PerformClick()
-                                           End Sub)
+                       OnForm("Form10", Sub(f)
+                                            Dim g As Form10 = f
+                                            g.TabControl1.SelectTab(1)
+                                            g.ComboBox14.Text = "SPPA" : g.ComboBox13.Text = "2569-12" : g.TextBox9.Text = "06,13,20,27"
+                                            g.ComboBox12.Text = "10" : g.ComboBox11.Text = "08.00" : g.ComboBox10.Text = "10" : g.ComboBox8.Text = "16.00"
+                                            g.ComboBox15.Text = "M" : g.ComboBox7.Text = "DDTT"
+                                            g.Button5.PerformClick()
+                                            g.Button6.PerformClick()
+                                        End Sub)
                        Main.Button27.PerformClick()
                        Main.Button28.PerformClick()
                        Assert.Equal({"2569-12", "SPPA", "PAGE01", "WC000004"}, Row(Main, 2).Skip(1).Take(4))
@@ -105,14 +116,13 @@ Public Class WebConfirmTests
         Using Server As New StandIn()
             Ui.Run(Sub()
                        Dim Main As Form1 = Start("sppa", "sppa1234")
-                       Ui.OnForm("Form10", Sub(f)
-                                               Dim g As Form10 = f
-                                               FillPage01(g, "1400000.25")
-                                               g.TextBox2.Text = "ปรับ'ปรุง"
-                                               g.Button1.PerformClick()
-                                               Assert.True(g.Visible)
-                                               g.Close()
-                                           End Sub)
+                       OnForm("Form10", Sub(f)
+                                            Dim g As Form10 = f
+                                            FillPage01(g, "1400000.25")
+                                            g.TextBox2.Text = "ปรับ'ปรุง"
+                                            g.Button1.PerformClick()
+                                            Assert.True(g.Visible)
+                                        End Sub)
                        Main.Button27.PerformClick()
                        Main.Close()
                    End Sub)
@@ -121,31 +131,35 @@ Public Class WebConfirmTests
         End Using
     End Sub
 
+    ''' <summary>After a look at a report's details, Form10's notepad (Form12) checks and returns rows.</summary>
     <Fact>
     Public Sub Form12ReturnsCheckedRowsToForm10AndRefusesABadTime()
         Using Server As New StandIn()
             Dim Rows As String = "05,08.00,05,09.15,Main,ปรับแต่ง,;30,23.45,31,00.00,Back,อื่นๆ,;"
             Ui.Run(Sub()
                        Dim Main As Form1 = Start("sppa", "sppa1234")
-                       Ui.OnForm("Form12", Sub(f)
-                                               Dim g As Form12 = f
-                                               g.TextBox1.Text = "05,08.00,05,09.10,Main,ปรับแต่ง,;"
-                                               g.Button4.PerformClick()
-                                               Assert.True(g.Visible)
-                                               g.TextBox1.Text = Rows.Replace(";", ";" & vbNewLine)
-                                               g.Button4.PerformClick()
-                                           End Sub)
-                       Ui.OnForm("Form10", Sub(f)
-                                               Dim g As Form10 = f
-                                               FillPage01(g, "1400000.25")
-                                               Handler(g, "LinkLabel3_LinkClicked")
-                                               Assert.Equal({"05,08.00,05,09.15,Main,ปรับแต่ง,;", "30,23.45,31,00.00,Back,อื่นๆ,;"}, g.ListBox1.Items.Cast(Of String))
-                                               g.Button1.PerformClick()
-                                           End Sub)
+                       OnForm("Form12", Sub(f)
+                                            Dim g As Form12 = f
+                                            g.TextBox1.Text = "05,08.00,05,09.10,Main,ปรับแต่ง,;"
+                                            g.Button4.PerformClick()
+                                            Assert.True(g.Visible)
+                                            g.TextBox1.Text = Rows.Replace(";", ";" & vbNewLine)
+                                            g.Button4.PerformClick()
+                                        End Sub)
+                       OnForm("Form10", Sub(f)
+                                            Dim g As Form10 = f
+                                            FillPage01(g, "1400000.25")
+                                            Handler(g, "LinkLabel3_LinkClicked")
+                                            Assert.Equal({"05,08.00,05,09.15,Main,ปรับแต่ง,;", "30,23.45,31,00.00,Back,อื่นๆ,;"}, g.ListBox1.Items.Cast(Of String))
+                                            g.Button1.PerformClick()
+                                        End Sub)
+                       OnForm("Form11", Sub(f) Assert.Equal("รายละเอียด", mode_public))
+                       Main.ListView2.Items(0).Selected = True
+                       Main.Button24.PerformClick()
                        Main.Button27.PerformClick()
                        Main.Close()
                    End Sub)
-            Assert.Equal("ตรวจพบข้อมูล #4 ไม่ถูกต้อง", Ui.Messages(1))
+            Assert.Contains("ตรวจพบข้อมูล #4 ไม่ถูกต้อง", Ui.Messages)
             Assert.Equal(Rows, Stored(Server, "WC000004")(7))
         End Using
     End Sub
@@ -155,12 +169,12 @@ Public Class WebConfirmTests
         Using Server As New StandIn()
             Ui.Run(Sub()
                        Dim Main As Form1 = Start("sppa", "sppa1234")
-                       Ui.OnForm("Form11", Sub(f)
-                                               Dim g As Form11 = f
-                                               Assert.Equal({"PAGE03", "Waiting", "02,09,16,23,30", "แก้ไข"}, {g.Label10.Text, g.Label11.Text, g.TextBox1.Text, mode_public})
-                                               g.TextBox1.Text = "02,09,16,23" : g.TextBox2.Text = "หยุดวันที่ 30"
-                                               g.Button4.PerformClick()
-                                           End Sub)
+                       OnForm("Form11", Sub(f)
+                                            Dim g As Form11 = f
+                                            Assert.Equal({"PAGE03", "Waiting", "02,09,16,23,30", "แก้ไข"}, {g.Label10.Text, g.Label11.Text, g.TextBox1.Text, mode_public})
+                                            g.TextBox1.Text = "02,09,16,23" : g.TextBox2.Text = "หยุดวันที่ 30"
+                                            g.Button4.PerformClick()
+                                        End Sub)
                        Main.ListView2.Items(1).Selected = True
                        Main.Button25.PerformClick()
                        Dim Saved As String() = Stored(Server, "WC000002")
@@ -184,26 +198,25 @@ Public Class WebConfirmTests
         Using Server As New StandIn()
             Ui.Run(Sub()
                        Dim Main As Form1 = Start("somsri", "somsri1234")
-                       Ui.OnForm("Form11", Sub(f)
-                                               Dim g As Form11 = f
-                                               g.Button1.PerformClick()
-                                               g.TextBox4.Text = "ตรวจแล้ว"
-                                               g.Button4.PerformClick()
-                                           End Sub)
+                       OnForm("Form11", Sub(f)
+                                            Dim g As Form11 = f
+                                            g.Button1.PerformClick()
+                                            g.TextBox4.Text = "ตรวจแล้ว"
+                                            g.Button4.PerformClick()
+                                        End Sub)
                        Main.ListView2.Items(2).Selected = True
                        Main.Button25.PerformClick()
                        Dim Saved As String() = Stored(Server, "WC000003")
                        Assert.Equal({"Accept", "802115.500", "ตรวจแล้ว", "สมศรี;วิศวกรตรวจสอบ"}, {Saved(13), Saved(6), Saved(16), Saved(17)})
                        Assert.Equal({"3", "2569-12", "SPPB", "PAGE01", "WC000003", "มานี", "2026-12-10T11:05:00", "Accept", "สมศรี", Saved(18), Saved(14), Saved(15)}, Row(Main, 2))
                        Assert.Matches("^\d{6}$", Saved(14))
-                       Ui.OnForm("Form11", Sub(f)
-                                               Dim g As Form11 = f
-                                               Assert.Equal("Waiting", g.Label11.Text)
-                                               g.Button2.PerformClick()
-                                               g.Button4.PerformClick()
-                                               Assert.True(g.Visible)
-                                               g.Close()
-                                           End Sub)
+                       OnForm("Form11", Sub(f)
+                                            Dim g As Form11 = f
+                                            Assert.Equal("Waiting", g.Label11.Text)
+                                            g.Button2.PerformClick()
+                                            g.Button4.PerformClick()
+                                            Assert.True(g.Visible)
+                                        End Sub)
                        Main.Button25.PerformClick()
                        Assert.Equal("Accept", Row(Main, 2)(7))
                        Main.Close()
@@ -218,13 +231,13 @@ Public Class WebConfirmTests
         Using Server As New StandIn()
             Ui.Run(Sub()
                        Dim Main As Form1 = Start("sppa", "sppa1234")
-                       Ui.OnForm("Form11", Sub(f) CType(f, Form11).Button5.PerformClick())
-                       Ui.OnForm("Form10", Sub(f)
-                                               Dim g As Form10 = f
-                                               Assert.Equal({"SPPA", "2569-11", "1,523,400.125", "01,00.00,01,08.30,M01,ปรับแต่ง,;"}, {g.ComboBox1.Text, g.ComboBox2.Text, g.TextBox1.Text, g.ListBox1.Items(0)})
-                                               Assert.Equal({True, False}, {g.CheckBox1.Checked, g.TabControl1.TabPages(1).Enabled})
-                                               g.Button1.PerformClick()
-                                           End Sub)
+                       OnForm("Form11", Sub(f) CType(f, Form11).Button5.PerformClick())
+                       OnForm("Form10", Sub(f)
+                                            Dim g As Form10 = f
+                                            Assert.Equal({"SPPA", "2569-11", "1,523,400.125", "01,00.00,01,08.30,M01,ปรับแต่ง,;"}, {g.ComboBox1.Text, g.ComboBox2.Text, g.TextBox1.Text, g.ListBox1.Items(0)})
+                                            Assert.Equal({True, False}, {g.CheckBox1.Checked, g.TabControl1.TabPages(1).Enabled})
+                                            g.Button1.PerformClick()
+                                        End Sub)
                        Main.ListView2.Items(0).Selected = True
                        Main.Button25.PerformClick()
                        Assert.Equal({"Form1"}, Application.OpenForms.Cast(Of Form).Select(Function(f) f.Name))
@@ -247,10 +260,7 @@ Public Class WebConfirmTests
             Dim Md5Match As String = "รหัสจากฐานข้อมูล : b6aae608c910ac08789fcbbcf58e7ca2" & vbCrLf & "รหัสที่พบในเอกสาร : b6aae608c910ac08789fcbbcf58e7ca2" & vbCrLf & vbCrLf & "[รหัสทั้งสองถูกต้องและตรงกัน]"
             Dim Open = Sub(Act As Action(Of Form13))
                            Dim Main As Form1 = Start("somsri", "somsri1234")
-                           Ui.OnForm("Form13", Sub(f)
-                                                   Act(f)
-                                                   f.Close()
-                                               End Sub)
+                           OnForm("Form13", Sub(f) Act(f))
                            Main.ListView2.Items(0).Selected = True
                            Main.Button26.PerformClick()
                            Main.Close()
@@ -262,19 +272,132 @@ Public Class WebConfirmTests
                                   g.Button1.PerformClick()
                               End Sub))
             Assert.Equal({"สร้างเอกสารสำเร็จแล้ว", Md5Match}, Ui.Messages.Skip(1))
-            Dim Page As String = IO.File.ReadAllText(IO.Path.Combine(Server.Data, "files" & URL39 & "/2569-11_SPPA_WC000001-P1.html"))
+            Dim PagePath As String = IO.Path.Combine(Server.Data, "files" & URL39 & "/2569-11_SPPA_WC000001-P1.html")
+            Dim Page As String = IO.File.ReadAllText(PagePath)
             Assert.Contains("<title>EWC 2569-11_SPPA_WC000001-P1</title>", Page)
             Dim History As String = Folder_DAT_History & "\History.txt"
             Assert.Matches("^\d\d/\d\d/\d{4} \d\d:\d\d:\d\d\|somsri\|2\|2569-11_SPPA_WC000001\|PAGE01$", IO.File.ReadAllLines(History).Single())
 
+            ' The check compares with the page shown: a page whose code was changed differs.
+            IO.File.WriteAllText(PagePath, Page.Replace("value=""b6aae608c910ac08789fcbbcf58e7ca2""", "value=""0"""))
             Dim Stopped = Assert.Throws(Of Exception)(Sub() Ui.Run(Sub() Open(Sub(g)
                                                                                   Assert.Equal("ตรวจสอบเอกสาร", g.Button1.Text)
                                                                                   g.Button1.PerformClick()
                                                                                   Assert.Throws(Of NotImplementedException)(AddressOf g.Button4.PerformClick)
                                                                               End Sub)))
             Assert.IsType(Of NotSupportedException)(Stopped.InnerException)
-            Assert.Equal(Md5Match, Ui.Messages.Last())
+            Assert.Equal(Md5Match.Replace("เอกสาร : b6aae608c910ac08789fcbbcf58e7ca2", "เอกสาร : 0").Replace("ถูกต้องและตรงกัน", "มีความแตกต่างกัน"), Ui.Messages.Last())
             Assert.Equal({"2", "4"}, IO.File.ReadAllLines(History).Select(Function(l) l.Split("|"c)(2)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Form11DetailsAndTheirNotepadAreReadOnly()
+        Using Server As New StandIn()
+            Ui.Run(Sub()
+                       Dim Main As Form1 = Start("somsri", "somsri1234")
+                       OnForm("Form12", Sub(f)
+                                            Dim g As Form12 = f
+                                            Assert.Equal({"01,00.00,01,08.30,M01,ปรับแต่ง,;" & vbNewLine, "True", "False"}, {g.TextBox1.Text, g.TextBox1.ReadOnly, g.Button4.Enabled})
+                                        End Sub)
+                       OnForm("Form11", Sub(f)
+                                            Dim g As Form11 = f
+                                            Assert.Equal({"มุมมอง: รายละเอียด", "1,523,400.125", "False", "False", "True"}, {g.Label19.Text, g.TextBox1.Text, g.Button1.Visible, g.Button4.Visible, g.TextBox4.ReadOnly})
+                                            Handler(g, "LinkLabel3_LinkClicked")
+                                        End Sub)
+                       Main.ListView2.Items(0).Selected = True
+                       Main.Button24.PerformClick()
+                       Main.Close()
+                   End Sub)
+        End Using
+    End Sub
+
+    ''' <summary>URL33's checks, as Form10 shows them: a number for PAGE01, and only the user's symbols.</summary>
+    <Fact>
+    Public Sub Form10ShowsTheServersRefusalOfANewReport()
+        Using Server As New StandIn()
+            Ui.Run(Sub()
+                       Dim Main As Form1 = Start("sppa", "sppa1234")
+                       OnForm("Form10", Sub(f)
+                                            Dim g As Form10 = f
+                                            FillPage01(g, "1.2.3")
+                                            g.Button1.PerformClick()
+                                            g.ComboBox1.Text = "SPPB" : g.TextBox1.Text = "5"
+                                            g.Button1.PerformClick()
+                                            Assert.True(g.Visible)
+                                        End Sub)
+                       Main.Button27.PerformClick()
+                       Main.Close()
+                   End Sub)
+            Assert.Equal({"ERROR: ปริมาณพลังงานไฟฟ้าต้องเป็นตัวเลข!", "ERROR: ไม่มีสิทธิรายงานของ SPPB!"}, Ui.Messages.Where(Function(m) m.StartsWith("ERROR")))
+            Assert.Equal(3, Server.DataLines("reports.txt").Count(Function(l) l.StartsWith("SP")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Form13RefusesAReportNotYetAccepted()
+        Using Server As New StandIn()
+            Ui.Run(Sub()
+                       Dim Main As Form1 = Start("somsri", "somsri1234")
+                       OnForm("Form13", Sub(f)
+                                            CType(f, Form13).Button1.PerformClick()
+                                            Assert.Equal("ยอมรับ", CType(f, Form13).Button1.Text)
+                                        End Sub)
+                       Main.ListView2.Items(1).Selected = True
+                       Main.Button26.PerformClick()
+                       Main.Close()
+                   End Sub)
+            Assert.Equal("ERROR: เอกสารยังไม่ได้รับการยอมรับ (สถานะ Waiting)!", Ui.Messages.Last())
+            Assert.False(IO.File.Exists(Folder_DAT_History & "\History.txt"))
+            Assert.False(IO.Directory.Exists(IO.Path.Combine(Server.Data, "files" & URL39)))
+        End Using
+    End Sub
+
+    ''' <summary>Posts a server form page with a token of the user's own, as the forms do.</summary>
+    Private Shared Function Post(ByVal Path As String, ByVal ParamArray IdValue() As String) As String
+        Using Client As New Net.WebClient With {.Encoding = Text.Encoding.UTF8}
+            Dim Url As String = HTTP_Prefix & ALVIVIA_PPAD_ServerURL & Path
+            Dim Fields As New Specialized.NameValueCollection
+            For Each m As Text.RegularExpressions.Match In Text.RegularExpressions.Regex.Matches(Client.DownloadString(Url), "id=""(FormID|ControlledCode)""[^>]*value=""([^""]*)""")
+                Fields(m.Groups(1).Value) = m.Groups(2).Value
+            Next
+            Fields("ApprovedCode") = ApprovedCode(Fields("ControlledCode"))
+            For j As Integer = 0 To IdValue.Length - 2 Step 2
+                Fields(IdValue(j)) = IdValue(j + 1)
+            Next
+            Return Text.RegularExpressions.Regex.Match(Text.Encoding.UTF8.GetString(Client.UploadValues(Url, Fields)), "<title>(.*?)</title>").Groups(1).Value
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' URL35's and URL38's rules that Form11 and Form13 rest on but do not reach: who may decide
+    ''' or edit what, and which reports a user may touch. Nothing stored changes.
+    ''' </summary>
+    <Fact>
+    Public Sub ServerRefusesEditsAndPagesOutsideTheReviewRules()
+        Using Server As New StandIn()
+            Dim Before As String() = Server.DataLines("reports.txt")
+            Dim Refusals As New List(Of String)
+            For Each c In {("sppa", "e79f03bf4c4d7d2109368e123577cf88", "SPPA", "WC000002", "Waiting", "Accept"),
+                           ("sppa", "", "SPPA", "WC000001", "Accept", "Waiting"),
+                           ("sppa", "", "SPPB", "WC000003", "Waiting", "Waiting"),
+                           ("somsri", "a419c7cd89bf7ccc15e8c839ee2037fc", "SPPA", "WC000002", "Waiting", "Waiting"),
+                           ("somsri", "", "SPPA", "WC000001", "Accept", "Reject"),
+                           ("somsri", "", "SPPA", "WC000002", "Waiting", "Done")}
+                If c.Item2 <> "" Then
+                    RandomToken = ""
+                    RandomToken = Mid(Post(URL44), 9)
+                    Post(URL30, "UserName", c.Item1, "Password", c.Item2)
+                    If c.Item1 = "somsri" Then Refusals.Add(Post(URL38, "SPPSymbol", "SPPA", "DOCNumber", "WC000002-P3"))
+                    If c.Item1 = "sppa" Then Refusals.Add(Post(URL38, "SPPSymbol", "SPPB", "DOCNumber", "WC000003-P1"))
+                End If
+                Refusals.Add(Post(URL35, "SPPSymbol", c.Item3, "DOCNumber", c.Item4, "DOCStatus_OLD", c.Item5, "DOCStatus_NEW", c.Item6, "Value1", "1", "RealName", c.Item1))
+            Next
+            RandomToken = ""
+            Assert.Equal({"ไม่มีสิทธิเปิดเอกสารของ SPPB", "ผู้ผลิตไม่สามารถกำหนดผลการตรวจสอบได้", "แก้ไขได้เฉพาะเอกสารสถานะ Waiting", "ไม่มีสิทธิแก้ไขเอกสารของ SPPB",
+                          "เอกสารยังไม่ได้รับการยอมรับ (สถานะ Waiting)", "ผู้ตรวจสอบต้องเลือก Accept, Reject หรือ Pending", "เอกสารสถานะ Accept ไม่สามารถตรวจสอบซ้ำได้",
+                          "DOCStatus_NEW ไม่ถูกต้อง: Done"}.Select(Function(m) "ERROR: " & m & "!"), Refusals)
+            Assert.Equal(Before, Server.DataLines("reports.txt"))
         End Using
     End Sub
 End Class
