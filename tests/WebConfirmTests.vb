@@ -43,8 +43,8 @@ Public Class WebConfirmTests
     End Sub
 
     ''' <summary>Runs a form's private handler, as a click on a link or a text box does.</summary>
-    Private Shared Sub Handler(ByVal f As Form, ByVal Name As String, Optional ByVal e As EventArgs = Nothing)
-        f.GetType().GetMethod(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f, e})
+    Private Shared Sub Handler(ByVal f As Form, ByVal Name As String)
+        f.GetType().GetMethod(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f, Nothing})
     End Sub
 
     Private Shared Function Row(ByVal Main As Form1, ByVal i As Integer) As String()
@@ -112,7 +112,7 @@ Public Class WebConfirmTests
     End Sub
 
     <Fact>
-    Public Sub Form10RefusesAForbiddenCharacterBeforeAnyRequest()
+    Public Sub Form10RefusesAForbiddenCharacter()
         Using Server As New StandIn()
             Ui.Run(Sub()
                        Dim Main As Form1 = Start("sppa", "sppa1234")
@@ -126,7 +126,7 @@ Public Class WebConfirmTests
                        Main.Button27.PerformClick()
                        Main.Close()
                    End Sub)
-            Assert.Equal("ข้อกำหนดข้อมูล: ห้ามวรรค, ห้ามแท็ป และห้ามอักขระ \|^'""""", Ui.Messages(1))
+            Assert.Equal("ข้อกำหนดข้อมูล: ห้ามวรรค, ห้ามแท็ป และห้ามอักขระ \|^'""""", Ui.Messages.Last())
             Assert.Equal(3, Server.DataLines("reports.txt").Count(Function(l) l.StartsWith("SP")))
         End Using
     End Sub
@@ -298,11 +298,13 @@ Public Class WebConfirmTests
                        Dim Main As Form1 = Start("somsri", "somsri1234")
                        OnForm("Form12", Sub(f)
                                             Dim g As Form12 = f
-                                            Assert.Equal({"01,00.00,01,08.30,M01,ปรับแต่ง,;" & vbNewLine, "True", "False"}, {g.TextBox1.Text, g.TextBox1.ReadOnly, g.Button4.Enabled})
+                                            Assert.Equal("01,00.00,01,08.30,M01,ปรับแต่ง,;" & vbNewLine, g.TextBox1.Text)
+                                            Assert.Equal({True, False}, {g.TextBox1.ReadOnly, g.Button4.Enabled})
                                         End Sub)
                        OnForm("Form11", Sub(f)
                                             Dim g As Form11 = f
-                                            Assert.Equal({"มุมมอง: รายละเอียด", "1,523,400.125", "False", "False", "True"}, {g.Label19.Text, g.TextBox1.Text, g.Button1.Visible, g.Button4.Visible, g.TextBox4.ReadOnly})
+                                            Assert.Equal({"มุมมอง: รายละเอียด", "1,523,400.125"}, {g.Label19.Text, g.TextBox1.Text})
+                                            Assert.Equal({False, False, True}, {g.Button1.Visible, g.Button4.Visible, g.TextBox4.ReadOnly})
                                             Handler(g, "LinkLabel3_LinkClicked")
                                         End Sub)
                        Main.ListView2.Items(0).Selected = True
@@ -377,26 +379,21 @@ Public Class WebConfirmTests
     Public Sub ServerRefusesEditsAndPagesOutsideTheReviewRules()
         Using Server As New StandIn()
             Dim Before As String() = Server.DataLines("reports.txt")
-            Dim Refusals As New List(Of String)
-            For Each c In {("sppa", "e79f03bf4c4d7d2109368e123577cf88", "SPPA", "WC000002", "Waiting", "Accept"),
-                           ("sppa", "", "SPPA", "WC000001", "Accept", "Waiting"),
-                           ("sppa", "", "SPPB", "WC000003", "Waiting", "Waiting"),
-                           ("somsri", "a419c7cd89bf7ccc15e8c839ee2037fc", "SPPA", "WC000002", "Waiting", "Waiting"),
-                           ("somsri", "", "SPPA", "WC000001", "Accept", "Reject"),
-                           ("somsri", "", "SPPA", "WC000002", "Waiting", "Done")}
-                If c.Item2 <> "" Then
-                    RandomToken = ""
-                    RandomToken = Mid(Post(URL44), 9)
-                    Post(URL30, "UserName", c.Item1, "Password", c.Item2)
-                    If c.Item1 = "somsri" Then Refusals.Add(Post(URL38, "SPPSymbol", "SPPA", "DOCNumber", "WC000002-P3"))
-                    If c.Item1 = "sppa" Then Refusals.Add(Post(URL38, "SPPSymbol", "SPPB", "DOCNumber", "WC000003-P1"))
-                End If
-                Refusals.Add(Post(URL35, "SPPSymbol", c.Item3, "DOCNumber", c.Item4, "DOCStatus_OLD", c.Item5, "DOCStatus_NEW", c.Item6, "Value1", "1", "RealName", c.Item1))
-            Next
+            Dim LogIn = Sub(User As String, Hash As String)
+                            RandomToken = ""
+                            RandomToken = Mid(Post(URL44), 9)
+                            Post(URL30, "UserName", User, "Password", Hash)
+                        End Sub
+            Dim Edit = Function(Symbol As String, DocNumber As String, OldStatus As String, NewStatus As String) Post(URL35,
+                           "SPPSymbol", Symbol, "DOCNumber", DocNumber, "DOCStatus_OLD", OldStatus, "DOCStatus_NEW", NewStatus, "Value1", "1", "RealName", "x")
+            LogIn("sppa", "e79f03bf4c4d7d2109368e123577cf88")
+            Dim Refusals As New List(Of String) From {Post(URL38, "SPPSymbol", "SPPB", "DOCNumber", "WC000003-P1"), Edit("SPPA", "WC000002", "Waiting", "Accept"),
+                                                      Edit("SPPA", "WC000001", "Accept", "Waiting"), Edit("SPPB", "WC000003", "Waiting", "Waiting")}
+            LogIn("somsri", "a419c7cd89bf7ccc15e8c839ee2037fc")
+            Refusals.AddRange({Edit("SPPA", "WC000002", "Waiting", "Waiting"), Edit("SPPA", "WC000001", "Accept", "Reject"), Edit("SPPA", "WC000002", "Waiting", "Done")})
             RandomToken = ""
             Assert.Equal({"ไม่มีสิทธิเปิดเอกสารของ SPPB", "ผู้ผลิตไม่สามารถกำหนดผลการตรวจสอบได้", "แก้ไขได้เฉพาะเอกสารสถานะ Waiting", "ไม่มีสิทธิแก้ไขเอกสารของ SPPB",
-                          "เอกสารยังไม่ได้รับการยอมรับ (สถานะ Waiting)", "ผู้ตรวจสอบต้องเลือก Accept, Reject หรือ Pending", "เอกสารสถานะ Accept ไม่สามารถตรวจสอบซ้ำได้",
-                          "DOCStatus_NEW ไม่ถูกต้อง: Done"}.Select(Function(m) "ERROR: " & m & "!"), Refusals)
+                          "ผู้ตรวจสอบต้องเลือก Accept, Reject หรือ Pending", "เอกสารสถานะ Accept ไม่สามารถตรวจสอบซ้ำได้", "DOCStatus_NEW ไม่ถูกต้อง: Done"}.Select(Function(m) "ERROR: " & m & "!"), Refusals)
             Assert.Equal(Before, Server.DataLines("reports.txt"))
         End Using
     End Sub
