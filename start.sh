@@ -1,7 +1,7 @@
 #!/usr/bin/env bash
 # Starts EIM against the server stand-in: builds the program and stubs/, starts stubs/server on
-# port $1 (8080 when not given), writes Setting.txt pointing at it into the working folder run/,
-# and runs EIM there on $DISPLAY, or under Xvfb when no display is set.
+# port $1 (8080 when not given) with its data in run/data, writes Setting.txt pointing at it into
+# the working folder run/, and runs EIM there on $DISPLAY, or under Xvfb when no display is set.
 set -e
 top=$(cd "$(dirname "$0")" && pwd)
 port=${1:-8080}
@@ -12,7 +12,9 @@ programs=$top/stubs/programs/bin/Debug/net48
 mkdir -p "$top/run" && cd "$top/run"
 # Mono runs a started rundll32.exe or iexplore.exe from the working folder; Explorer is found on PATH.
 cp "$programs/rundll32.exe" "$programs/iexplore.exe" .
-mono "$top/stubs/server/bin/Debug/net48/server.exe" "$port" &
+# The server keeps what is posted in run/data, a copy of its shipped data made on the first start.
+[ -d data ] || cp -r "$top/stubs/server/bin/Debug/net48/data" data
+mono "$top/stubs/server/bin/Debug/net48/server.exe" "$port" "$PWD/data" &
 server=$!
 trap 'kill $server' EXIT
 # EIM_SystemFolder & "\Setting.txt" is one file name in the working folder under Mono.
