@@ -87,6 +87,7 @@ Partial Class Form1
         Me.Label20 = New System.Windows.Forms.Label()
         Me.TextBox15 = New System.Windows.Forms.TextBox()
         Me.Button29 = New System.Windows.Forms.Button()
+        Me.LinkLabel1 = New System.Windows.Forms.LinkLabel()
         Me.WebBrowser23 = New System.Windows.Forms.WebBrowser()
         Me.WebBrowser1 = New System.Windows.Forms.WebBrowser()
         Me.ColumnHeader1 = New System.Windows.Forms.ColumnHeader()
@@ -231,7 +232,7 @@ Partial Class Form1
         '
         'TabPage4
         '
-        Me.TabPage4.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label16, Me.TextBox11, Me.Label17, Me.TextBox12, Me.Label18, Me.TextBox13, Me.Label19, Me.TextBox14, Me.Label20, Me.TextBox15, Me.Button29})
+        Me.TabPage4.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label16, Me.TextBox11, Me.Label17, Me.TextBox12, Me.Label18, Me.TextBox13, Me.Label19, Me.TextBox14, Me.Label20, Me.TextBox15, Me.Button29, Me.LinkLabel1})
         Me.TabPage4.Location = New System.Drawing.Point(4, 22)
         Me.TabPage4.Name = "TabPage4"
         Me.TabPage4.Size = New System.Drawing.Size(860, 454)
@@ -645,6 +646,14 @@ Partial Class Form1
         Me.Button29.TabIndex = 63
         Me.Button29.Text = "บันทึก"
         '
+        'LinkLabel1
+        '
+        Me.LinkLabel1.Location = New System.Drawing.Point(8, 196)
+        Me.LinkLabel1.Name = "LinkLabel1"
+        Me.LinkLabel1.Size = New System.Drawing.Size(200, 20)
+        Me.LinkLabel1.TabIndex = 64
+        Me.LinkLabel1.Text = "ข้อตกลงการใช้งาน"
+        '
         'WebBrowser23
         '
         Me.WebBrowser23.Visible = False
@@ -887,6 +896,7 @@ Partial Class Form1
     Friend WithEvents Label20 As System.Windows.Forms.Label
     Friend WithEvents TextBox15 As System.Windows.Forms.TextBox
     Friend WithEvents Button29 As System.Windows.Forms.Button
+    Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel
     Friend WithEvents WebBrowser23 As System.Windows.Forms.WebBrowser
     Friend WithEvents WebBrowser1 As System.Windows.Forms.WebBrowser
     Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader

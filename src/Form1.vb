@@ -267,4 +267,13 @@ Public Class Form1
         EIM_Connect_Timeout = TextBox13.Text * 1 + EIM_IncrementalStep * 1
         WriteSystemTxt()
     End Sub
+
+    Private Sub Label142_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label142.Click
+        If AppVersion <> WebBrowser23.DocumentTitle Then Process.Start("iexplore.exe", WebBrowser23.Url.ToString())
+    End Sub
+
+    Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
+        TargetURL = URL20 & "|OTHER-AGREEMENT-REVIEW"
+        Form6.ShowDialog() : Form6.Dispose()
+    End Sub
 End Class

@@ -39,6 +39,9 @@ Public Class StartTests
                        Assert.Equal(AppVersion, Main.Label142.Text)
                        Assert.InRange(CDbl(DiffTimeMessages), 0, 5)
                        Assert.Contains(Token, String.Join(vbLf, Server.DataLines("tokens.txt")))
+                       ' The link of the tab กำหนดค่าระบบ shows the agreement again; ยอมรับ closes it.
+                       Main.GetType().GetMethod("LinkLabel1_LinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main, {Nothing, Nothing})
+                       Assert.Equal(URL20 & "|OTHER-AGREEMENT-REVIEW", TargetURL)
                        Main.Close()
                    End Sub)
             Assert.Equal(3, Ui.Messages.Count)
@@ -46,8 +49,8 @@ Public Class StartTests
             Assert.Equal("ระบบตรวจไม่พบ 'รหัสผู้ใช้' และ 'รหัสผ่าน' ที่สอดคล้องกัน", Ui.Messages(1))
             Assert.StartsWith("กรุณาอ่านข้อมูลข่าวสาร", Ui.Messages(2))
             Assert.Equal({"sppa"}, IO.File.ReadAllLines(EIM_SystemFolder & "\Users.txt"))
-            Assert.Contains(Server.DataLines("transactions.log"), Function(l) InStr(l, "sppa") > 0 And InStr(l, "Physical Address: " & MacAddress & " ได้อ่านและยอมรับ EULA_") > 0)
-            Assert.Contains(Server.DataLines("macs.txt"), Function(l) InStr(l, "sppa") > 0 And InStr(l, MacAddress) > 0)
+            Assert.Equal(2, Server.DataLines("transactions.log").Count(Function(l) InStr(l, "sppa") > 0 And InStr(l, "Physical Address: " & MacAddress & " ได้อ่านและยอมรับ EULA_") > 0))
+            Assert.Single(Server.DataLines("macs.txt"), Function(l) InStr(l, "sppa") > 0 And InStr(l, MacAddress) > 0)
             Assert.DoesNotContain(Token, String.Join(vbLf, Server.DataLines("tokens.txt")))
         End Using
     End Sub
@@ -74,9 +77,12 @@ Public Class StartTests
                        Dim Main As Form1 = StartForm1("admin", "admin1234")
                        Assert.Equal(Color.Red, Main.Label142.BackColor)
                        Assert.Equal(AppVersion & " [EIM-2000 is Now Available! Click Here to Download]", Main.Label142.Text)
+                       Main.GetType().GetMethod("Label142_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main, {Nothing, Nothing})
+                       Ui.Pump(3000)
                        Main.Close()
                    End Sub)
             Assert.Equal("คุณต้องการ Download โปรแกรมรุ่นใหม่ (EIM-2000) หรือไม่?", Ui.Messages(0))
+            Assert.Contains("iexplore.exe " & HTTP_Prefix & ALVIVIA_PPAD_ServerURL & URL32, IO.File.ReadAllText(IO.Path.Combine(Server.Folder, "programs.log")))
         End Using
     End Sub
 
