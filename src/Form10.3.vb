@@ -246,11 +246,13 @@ Partial Public Class Form10
             Next Position
 
             task_public = "Waiting"
+            Dim UserPublic As String = user_public
             user_public = "SPPX"
             page_public = "PAGE01"
             work_public = ComboBox2.Text
 
             Form12.ShowDialog(Me)
+            user_public = UserPublic
 
             ' An empty result from Form12 leaves the list unchanged. The list is cleared only when
             ' new text comes back.
@@ -266,6 +268,7 @@ Partial Public Class Form10
                         ListBox1.Items.Add(TargetString & ";")
                     End If
                 Next Position
+                ListBox1.Items.Add("") : ListBox1.SelectedIndex = ListBox1.Items.Count - 1
             End If
 
         End If
@@ -287,11 +290,13 @@ Partial Public Class Form10
             Next Position
 
             task_public = "Waiting"
+            Dim UserPublic As String = user_public
             user_public = "SPPX"
             page_public = "PAGE03"
             work_public = ComboBox13.Text
 
             Form12.ShowDialog(Me)
+            user_public = UserPublic
 
             If text_public <> "" Then
                 ListBox2.Items.Clear()
@@ -302,6 +307,7 @@ Partial Public Class Form10
                         ListBox2.Items.Add(TargetString & ";")
                     End If
                 Next Position
+                ListBox2.Items.Add("") : ListBox2.SelectedIndex = ListBox2.Items.Count - 1
             End If
 
         End If
@@ -333,7 +339,7 @@ Partial Public Class Form10
                 ' The whole comma-separated file list is put into the path, followed by "|OTHER",
                 ' and Form6 reads it from TargetURL.
                 TargetURL = URL27_WC & "/" & ComboBox2.Text & "/" & ComboBox1.Text & "/" & TextBox67.Text & "|OTHER"
-                Form6.Show(Me)
+                Form6.ShowDialog(Me) : Form6.Dispose()
             End If
         End If
     End Sub

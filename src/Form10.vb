@@ -92,6 +92,7 @@ Partial Public Class Form10
                 ' Empty segments are dropped, and each kept item is stored with a trailing ";".
                 If s <> "" Then ListBox1.Items.Add(s & ";")
             Next
+            ListBox1.Items.Add("") : ListBox1.SelectedIndex = ListBox1.Items.Count - 1
             ' "[[SHOW]]" inside field 6 is not kept in the text; its presence is carried by the
             ' check box instead.
             If InStr(1, inString(data_sender, "\", 6), "[[SHOW]]") > 0 Then
@@ -118,6 +119,7 @@ Partial Public Class Form10
                 s = inString(str, ";", i)
                 If s <> "" Then ListBox2.Items.Add(s & ";")
             Next
+            ListBox2.Items.Add("") : ListBox2.SelectedIndex = ListBox2.Items.Count - 1
             If InStr(1, inString(data_sender, "\", 6), "[[SHOW]]") > 0 Then
                 TextBox7.Text = Replace(inString(data_sender, "\", 6), "[[SHOW]]", "")
                 CheckBox2.Checked = True

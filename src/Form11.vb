@@ -850,7 +850,7 @@ v_Err:
                 ' The path is built from year-month, seller and the whole attachment list, with
                 ' "|OTHER" appended.
                 TargetURL = URL27_WC & "/" & Label7.Text & "/" & Label15.Text & "/" & TextBox67.Text & "|OTHER"
-                Form6.Show(Me)
+                Form6.ShowDialog(Me) : Form6.Dispose()
             Else
                 'Do nothing!
             End If

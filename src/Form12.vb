@@ -75,8 +75,9 @@ Public Class Form12
             Case 11 : imm = 30
             Case 12 : imm = 31
         End Select
-        ' Entries are split on ';' only, so line breaks typed in the box are dropped here.
-        sRet = Replace(TextBox1.Text, vbNewLine, "")
+        ' Entries are split on ';' only, so line breaks typed in the box (CR LF, or LF alone) are
+        ' dropped here.
+        sRet = Replace(Replace(TextBox1.Text, vbCr, ""), vbLf, "")
         iCount = maxColumn(sRet, ";")
         text_public = ""
         For itmp = 1 To iCount

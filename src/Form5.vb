@@ -429,7 +429,7 @@ Public Class Form5
                 Select Case MsgBox(Replace(ListView1.Items.Item(ListView1.FocusedItem.Index).SubItems(1).Text, ", ", vbCrLf) & vbCrLf + vbCrLf & "ต้องการเปิดเอกสารหรือไม่?", MsgBoxStyle.OkCancel + MsgBoxStyle.Information, "ข้อความ: " & ListView1.Items.Item(ListView1.FocusedItem.Index).Text)
                     Case MsgBoxResult.Ok
                         TargetURL = URL27 & "/" & ListView1.Items(0).SubItems(1).Text & "/" & ListView1.Items(1).SubItems(1).Text & "/" & ListView1.Items.Item(ListView1.FocusedItem.Index).SubItems(1).Text & "|OTHER"
-                        Form6.Show(Me)
+                        Form6.ShowDialog(Me) : Form6.Dispose()
                     Case MsgBoxResult.Cancel
                 End Select
             Else

@@ -80,9 +80,10 @@ Public Class WebConfirmTests
                                             g.Button35.PerformClick()
                                             Attached = g.TextBox67.Text
                                             ' The attachment box lists the stored files (URL25 |OTHER) in Form6.
+                                            Dim Title As String = ""
+                                            OnForm("Form6", Sub(v) Title = CType(v, Form6).WebBrowser1.DocumentTitle)
                                             Handler(g, "TextBox68_MouseClick")
-                                            Assert.Equal("FINISH: ไฟล์สิ่งแนบ 1 ไฟล์", EIM.My.MyProject.Forms.Form6.WebBrowser1.DocumentTitle)
-                                            EIM.My.MyProject.Forms.Form6.Close()
+                                            Assert.Equal("FINISH: ไฟล์สิ่งแนบ 1 ไฟล์", Title)
                                             g.Button1.PerformClick()
                                         End Sub)
                        Main.Button27.PerformClick()
@@ -143,14 +144,18 @@ Public Class WebConfirmTests
                                             g.TextBox1.Text = "05,08.00,05,09.10,Main,ปรับแต่ง,;"
                                             g.Button4.PerformClick()
                                             Assert.True(g.Visible)
-                                            g.TextBox1.Text = Rows.Replace(";", ";" & vbNewLine)
+                                            g.TextBox1.Text = Rows.Replace(";", ";" & vbLf)
                                             g.Button4.PerformClick()
                                         End Sub)
                        OnForm("Form10", Sub(f)
                                             Dim g As Form10 = f
                                             FillPage01(g, "1400000.25")
                                             Handler(g, "LinkLabel3_LinkClicked")
-                                            Assert.Equal({"05,08.00,05,09.15,Main,ปรับแต่ง,;", "30,23.45,31,00.00,Back,อื่นๆ,;"}, g.ListBox1.Items.Cast(Of String))
+                                            Assert.Equal({"05,08.00,05,09.15,Main,ปรับแต่ง,;", "30,23.45,31,00.00,Back,อื่นๆ,;", ""}, g.ListBox1.Items.Cast(Of String))
+                                            ' The row buttons work on the refilled list: add goes above the selected blank row, delete takes it away.
+                                            g.ComboBox3.Text = "06" : g.Button3.PerformClick()
+                                            g.ListBox1.SelectedIndex = 2 : g.Button7.PerformClick()
+                                            Assert.Equal(3, g.ListBox1.Items.Count)
                                             g.Button1.PerformClick()
                                         End Sub)
                        OnForm("Form11", Sub(f) Assert.Equal("รายละเอียด", mode_public))

@@ -5,9 +5,9 @@
 ' and form elements (input, textarea, select, form, img, button), gets and sets their attributes,
 ' posts the enclosing form on a submit click (multipart/form-data when it holds a file input),
 ' asks for a file with an OpenFileDialog on a file input click, shows the page's text in a
-' read-only TextBox, and raises LoadStarted / LoadFinished. Members nothing calls throw
-' NotSupportedException (grouped, several interface members to one), and those WinForms calls
-' without need are no-ops. Built against ref/ (see there why), bound to the GAC's
+' read-only TextBox (text inputs and textareas as their current values), and raises LoadStarted /
+' LoadFinished. Members nothing calls throw NotSupportedException (grouped, several interface
+' members to one), and those WinForms calls without need are no-ops. Built against ref/ (see there why), bound to the GAC's
 ' Mono.WebBrowser 4.0.0.0 at run time.
 Option Strict On
 Option Explicit On
@@ -142,11 +142,16 @@ Namespace Mono.WebKit
         Private Sub Show(id As Integer, d As Doc)
             If closed OrElse id <> nav Then Return
             doc = d : loading = False
-            If view IsNot Nothing AndAlso Not view.IsDisposed Then view.Text = d.Text
+            ShowText(d)
             ' The designer's empty Url: IE loads it only once the form is shown, so a form that is
             ' only created (as Form8 is for its CheckErrorInput) raises nothing for it.
             If d.Url = "about:blank" Then Return
             RaiseEvent LoadFinished(Me, New LoadFinishedEventArgs(d.Url))
+        End Sub
+
+        ' The text of the page shown, with its fields' values as they are now.
+        Friend Sub ShowText(d As Doc)
+            If d Is doc AndAlso view IsNot Nothing AndAlso Not view.IsDisposed Then view.Text = d.Text
         End Sub
 
         ' ---- what InvokeMember("click") / ("submit") does ----
@@ -406,7 +411,8 @@ Namespace Mono.WebKit
         Inherits Node
         Implements IDocument, IDocumentType
 
-        Friend ReadOnly Browser As WebBrowser, Url As String, Source As String, Text As String, Enc As Encoding
+        Friend ReadOnly Browser As WebBrowser, Url As String, Source As String, Enc As Encoding
+        Private ReadOnly Shown As String     ' the page as a browser shows it, fields still as tags
         Friend ReadOnly Elements As New List(Of El)
         Friend ReadOnly Root As El, IsText As Boolean
         Private titleText As String = ""
@@ -421,13 +427,26 @@ Namespace Mono.WebKit
             If skip = 0 OrElse data.Length < skip OrElse Not data.Take(skip).SequenceEqual(Enc.GetPreamble()) Then skip = 0
             Source = Enc.GetString(data, skip, data.Length - skip)
             Root = New El(Me, "html", Nothing, Source)
-            If IsText Then Text = Source : Return
+            If IsText Then Return
             Parse()
             Dim t = Regex.Replace(Source, "<!--.*?-->|<(script|style|title)\b.*?</\1\s*>", "", RegexOptions.Singleline Or RegexOptions.IgnoreCase)
-            t = Regex.Replace(t, "<(br|/p|/div|/tr|/h\d|/li|/table|/form)\b[^>]*>", vbLf, RegexOptions.IgnoreCase)
-            t = WebUtility.HtmlDecode(Regex.Replace(t, "<[^>]*>", ""))
-            Text = String.Join(vbCrLf, t.Split(ControlChars.Lf).Select(Function(l) l.Trim()).Where(Function(l) l <> ""))
+            Shown = Regex.Replace(t, "<(br|/p|/div|/tr|/h\d|/li|/table|/form)\b[^>]*>", vbLf, RegexOptions.IgnoreCase)
         End Sub
+
+        ' The page's text; each text input and textarea stands as its value, where it is on the page.
+        Friend ReadOnly Property Text As String
+            Get
+                If IsText Then Return Source
+                Dim fields = Elements.Where(Function(e) e.Tag = "input" OrElse e.Tag = "textarea").ToList(), k = -1
+                Dim t = Regex.Replace(Shown, "<textarea\b.*?</textarea\s*>|<input\b[^>]*>", Function(m)
+                                                                                          k += 1
+                                                                                          Dim e = fields(k)
+                                                                                          Return If(e.Tag = "textarea" OrElse e.InputType = "text", " " & WebUtility.HtmlEncode(e.Value) & " ", "")
+                                                                                      End Function, RegexOptions.Singleline Or RegexOptions.IgnoreCase)
+                t = WebUtility.HtmlDecode(Regex.Replace(t, "<[^>]*>", ""))
+                Return String.Join(vbCrLf, t.Split(ControlChars.Lf).Select(Function(l) l.Trim()).Where(Function(l) l <> ""))
+            End Get
+        End Property
 
         ' Content-Type charset, then <meta charset>, else UTF-8 (a UTF-8 BOM wins).
         Private Shared Function PickEncoding(data As Byte(), contentType As String) As Encoding
@@ -691,6 +710,7 @@ Namespace Mono.WebKit
         End Function
         Public Sub SetAttribute(name As String, value As String) Implements IElement.SetAttribute
             Attrs(name) = If(value, "")
+            If name = "value" Then Doc.Browser.ShowText(Doc)
         End Sub
         Public Function HasAttribute(name As String) As Boolean Implements IElement.HasAttribute
             Return Attrs.ContainsKey(name)
