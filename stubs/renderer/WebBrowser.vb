@@ -7,8 +7,8 @@
 ' asks for a file with an OpenFileDialog on a file input click, shows the page's text in a
 ' read-only TextBox (text inputs and textareas as their current values), and raises LoadStarted /
 ' LoadFinished. Members nothing calls throw NotSupportedException (grouped, several interface
-' members to one), and those WinForms calls without need are no-ops. Built against ref/ (see there why), bound to the GAC's
-' Mono.WebBrowser 4.0.0.0 at run time.
+' members to one), and those WinForms calls without need are no-ops. Built against ref/ (see
+' there why), bound to the GAC's Mono.WebBrowser 4.0.0.0 at run time.
 Option Strict On
 Option Explicit On
 Option Infer On
@@ -438,11 +438,12 @@ Namespace Mono.WebKit
             Get
                 If IsText Then Return Source
                 Dim fields = Elements.Where(Function(e) e.Tag = "input" OrElse e.Tag = "textarea").ToList(), k = -1
-                Dim t = Regex.Replace(Shown, "<textarea\b.*?</textarea\s*>|<input\b[^>]*>", Function(m)
-                                                                                          k += 1
-                                                                                          Dim e = fields(k)
-                                                                                          Return If(e.Tag = "textarea" OrElse e.InputType = "text", " " & WebUtility.HtmlEncode(e.Value) & " ", "")
-                                                                                      End Function, RegexOptions.Singleline Or RegexOptions.IgnoreCase)
+                Dim t = Regex.Replace(Shown, "<textarea\b.*?</textarea\s*>|<input\b[^>]*>",
+                    Function(m)
+                        k += 1
+                        Dim e = fields(k)
+                        Return If(e.Tag = "textarea" OrElse e.InputType = "text", " " & WebUtility.HtmlEncode(e.Value) & " ", "")
+                    End Function, RegexOptions.Singleline Or RegexOptions.IgnoreCase)
                 t = WebUtility.HtmlDecode(Regex.Replace(t, "<[^>]*>", ""))
                 Return String.Join(vbCrLf, t.Split(ControlChars.Lf).Select(Function(l) l.Trim()).Where(Function(l) l <> ""))
             End Get
