@@ -239,6 +239,12 @@ Partial Public Class Form10
         CountError += Form1.CheckErrorInputOracle(TextBox2.Text, True)
         CountError += Form1.CheckErrorInputOracle(TextBox3.Text, True)
         CountError += Form1.CheckErrorInputOracle(TextBox4.Text, True)
+        ' A row keeps its six fields and its closing ";" only when the free text holds no ",", ";"
+        ' or any of those characters. The blank placeholder passes.
+        For Each Row As String In ListBox1.Items
+            CountError += Form1.CheckErrorInputOracle(Row, False)
+            If Row <> "" And (maxColumn(Row, ",") <> 7 Or InStr(1, Row, ";") <> Len(Row)) Then CountError += 1
+        Next
         If CountError = 0 Then
             ' The flag is cleared before Navigate so Wait only ends on this load or on the
             ' timeout.
@@ -295,7 +301,9 @@ Partial Public Class Form10
                     Form1.ToolStripStatusLabel3.ForeColor = Color.Yellow
                     Form1.ToolStripStatusLabel3.Text = "สถานะดำเนินการ: บันทึกข้อมูล (" & i & ") - ส่งข้อมูลไปยังเครื่องแม่ข่าย กฟผ."
                     ' ControlledCode is read again from each freshly loaded page. ApprovedCode is
-                    ' derived from it, so it must never be reused from an earlier attempt.
+                    ' derived from it, so it must never be reused from an earlier attempt. A reload
+                    ' that brought no form ends the attempts.
+                    If WebBrowser10.Document.GetElementById("ControlledCode") Is Nothing Then Exit Do
                     AppCode = WebBrowser10.Document.GetElementById("ControlledCode").GetAttribute("value")
                     WebBrowser10.Document.GetElementById("ApprovedCode").SetAttribute("value", ApprovedCode(AppCode))
                     WebBrowser10.Document.GetElementById("SPPSymbol").SetAttribute("value", ComboBox1.Text)

@@ -114,7 +114,8 @@ Partial Public Class Form10
 
                     ' ControlledCode is read again on every pass because the page is reloaded
                     ' between attempts. ApprovedCode must be derived from the code on the page
-                    ' that is actually submitted.
+                    ' that is actually submitted. A reload that brought no form ends the attempts.
+                    If WebBrowser10.Document.GetElementById("ControlledCode") Is Nothing Then Exit Do
                     TargetCode = WebBrowser10.Document.GetElementById("ControlledCode").GetAttribute("value")
                     WebBrowser10.Document.GetElementById("ApprovedCode").SetAttribute("value", ApprovedCode(TargetCode))
 
@@ -474,7 +475,7 @@ Partial Public Class Form10
                     End If
                     ToolTip1.SetToolTip(TextBox68, "คลิ๊กเพื่อเปิดไฟล์: " & TextBox67.Text)
                 Else
-                    MsgBox("'เวลาการเชื่อมต่อ' ที่กำหนดไว้ " & (EIM_Connect_Timeout + (i - 1) * EIM_IncrementalStep) * 1000 * 10 & " วินาที อาจไม่เพียงพอ", vbOKOnly + vbExclamation, "คำเตือน: ไม่สามารถดำเนินการต่อได้!")
+                    MsgBox("'เวลาการเชื่อมต่อ' ที่กำหนดไว้ " & EIM_Connect_Timeout & " วินาที อาจไม่เพียงพอ", vbOKOnly + vbExclamation, "คำเตือน: ไม่สามารถดำเนินการต่อได้!")
                 End If
 
             Else

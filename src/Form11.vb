@@ -304,7 +304,7 @@ Public Class Form11
                 If sChange = "" Then
                     Exit Sub
                 Else
-                    If Mid(sChange, Len(sChange) - 1) <> ",;" Then
+                    If Microsoft.VisualBasic.Right(sChange, 2) <> ",;" Then
                         sError = "รูปแบบไม่ถูกต้อง"
                         ' With sError already set, the jump skips every later check and lands on
                         ' the warning branch.
@@ -407,14 +407,14 @@ Public Class Form11
                                 If sE1 = "" Then
                                     sError = "ข้อมูล #5 ไม่ถูกต้อง"
                                 End If
-                                If InStr(1, "ปรับแต่ง|ผิดปกติ-ใช้ Main|ผิดปกติ-ใช้ Back|ผิดปกติ-ใช้ Zero|อื่นๆ", sE2) = 0 Then
+                                If Array.IndexOf(Split("ปรับแต่ง|ผิดปกติ-ใช้ Main|ผิดปกติ-ใช้ Back|ผิดปกติ-ใช้ Zero|อื่นๆ", "|"), sE2) < 0 Then
                                     sError = "ข้อมูล #6 ไม่ถูกต้อง"
                                 End If
                             Else
-                                If InStr(1, "M|E|D|S|O", sE1) = 0 Then
+                                If Array.IndexOf(Split("M|E|D|S|O", "|"), sE1) < 0 Then
                                     sError = "ข้อมูล #5 ไม่ถูกต้อง"
                                 End If
-                                If InStr(1, "DDTT|DTDT", sE2) = 0 Then
+                                If Array.IndexOf(Split("DDTT|DTDT", "|"), sE2) < 0 Then
                                     sError = "ข้อมูล #6 ไม่ถูกต้อง"
                                 End If
                             End If
@@ -535,7 +535,9 @@ v_Err:
                     Form1.ToolStripStatusLabel3.Text = "สถานะดำเนินการ: บันทึกข้อมูล (" & iRetry & ") - ส่งข้อมูลไปยังเครื่องแม่ข่าย zenratix."
 
                     ' ControlledCode is read again on every pass because a failed pass reloads the
-                    ' page below. ApprovedCode is computed from that fresh value.
+                    ' page below. ApprovedCode is computed from that fresh value. A reload that
+                    ' brought no form ends the attempts.
+                    If WebBrowser1.Document.GetElementById("ControlledCode") Is Nothing Then Exit Do
                     sControlledCode = WebBrowser1.Document.GetElementById("ControlledCode").GetAttribute("value")
 
                     'ALVIVIA_ID
@@ -989,7 +991,7 @@ v_Err:
                     End If
                     ToolTip1.SetToolTip(TextBox68, "คลิ๊กเพื่อเปิดไฟล์: " & TextBox67.Text)
                 Else
-                    MsgBox("'เวลาการเชื่อมต่อ' ที่กำหนดไว้ " & (EIM_Connect_Timeout + ((iRetry - 1) * EIM_IncrementalStep)) * 1000 * 10 & " วินาที อาจไม่เพียงพอ", MsgBoxStyle.Exclamation, "คำเตือน: ไม่สามารถดำเนินการต่อได้!")
+                    MsgBox("'เวลาการเชื่อมต่อ' ที่กำหนดไว้ " & EIM_Connect_Timeout & " วินาที อาจไม่เพียงพอ", MsgBoxStyle.Exclamation, "คำเตือน: ไม่สามารถดำเนินการต่อได้!")
                 End If
 
             Else

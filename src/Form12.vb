@@ -174,14 +174,14 @@ Public Class Form12
                             If sdtls = "" Then
                                 serr = "ข้อมูล #5 ไม่ถูกต้อง"
                             End If
-                            If InStr(1, "ปรับแต่ง|ผิดปกติ-ใช้ Main|ผิดปกติ-ใช้ Back|ผิดปกติ-ใช้ Zero|อื่นๆ", sdta) = 0 Then
+                            If Array.IndexOf(Split("ปรับแต่ง|ผิดปกติ-ใช้ Main|ผิดปกติ-ใช้ Back|ผิดปกติ-ใช้ Zero|อื่นๆ", "|"), sdta) < 0 Then
                                 serr = "ข้อมูล #6 ไม่ถูกต้อง"
                             End If
                         Else
-                            If InStr(1, "M|E|D|S|O", sdtls) = 0 Then
+                            If Array.IndexOf(Split("M|E|D|S|O", "|"), sdtls) < 0 Then
                                 serr = "ข้อมูล #5 ไม่ถูกต้อง"
                             End If
-                            If InStr(1, "DDTT|DTDT", sdta) = 0 Then
+                            If Array.IndexOf(Split("DDTT|DTDT", "|"), sdta) < 0 Then
                                 serr = "ข้อมูล #6 ไม่ถูกต้อง"
                             End If
                         End If

@@ -15,9 +15,11 @@ Public Class Form13
         ' The image must be at least 9 pixels wide and 4 high, or GetPixel throws.
         If bm1.GetPixel(8, 3) = Color.FromArgb(255, 0, 0) Then
             FoundRedPixel = True
+            bm1.Dispose()
             Exit Function
         End If
         FoundRedPixel = False
+        bm1.Dispose()
     End Function
 
     Public Sub RefreshPage()
@@ -201,7 +203,9 @@ Public Class Form13
                     Form1.ToolStripStatusLabel3.ForeColor = Color.Yellow
                     Form1.ToolStripStatusLabel3.Text = "สถานะดำเนินการ: บันทึกข้อมูล (" & myRetryCounter & ") - ส่งข้อมูลไปยังเครื่องแม่ข่าย zenratix."
 
-                    ' Read again on every attempt, because each retry reloads the form.
+                    ' Read again on every attempt, because each retry reloads the form; a reload
+                    ' that brought no form ends the attempts.
+                    If WebBrowser1.Document.GetElementById("ControlledCode") Is Nothing Then Exit Do
                     myControlledCode = WebBrowser1.Document.GetElementById("ControlledCode").GetAttribute("value")
 
                     WebBrowser1.Document.GetElementById("ApprovedCode").SetAttribute("value", ApprovedCode(myControlledCode))
@@ -322,7 +326,7 @@ Public Class Form13
         ' Errors from creating the folder, writing the file or starting the browser are ignored.
         On Error Resume Next
 
-        If Dir(EIM_SystemFolder) = "" Then MkDir(EIM_SystemFolder)
+        If Dir(EIM_SystemFolder, vbDirectory) = "" Then MkDir(EIM_SystemFolder)
 
         ' False overwrites any earlier copy of the instruction page.
         myFile = New System.IO.StreamWriter(EIM_SystemFolder & "\EWC_PageSetup.html", False, System.Text.Encoding.UTF8)

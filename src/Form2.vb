@@ -42,6 +42,7 @@ Skip:
             MaxRetry = 1
             Do
                 Form1.ToolStripStatusLabel3.ForeColor = Color.Yellow : Form1.ToolStripStatusLabel3.Text = "สถานะดำเนินการ: ค้นหาผู้ใช้ (" & MaxRetry & ") - ส่งข้อมูลไปยังเครื่องแม่ข่าย zenratix."
+                If WebBrowser3.Document.GetElementById("ControlledCode") Is Nothing Then Exit Do
                 strCheck3 = WebBrowser3.Document.GetElementById("ControlledCode").GetAttribute("value")
                 WebBrowser3.Document.GetElementById("ApprovedCode").SetAttribute("value", ApprovedCode(strCheck3))
                 WebBrowser3.Document.GetElementById("UserName").SetAttribute("value", ComboBox1.Text)
@@ -81,7 +82,7 @@ Skip:
                     LoginOK = True
                     If InStr(1, LocalUser, "[" & ComboBox1.Text & "]") = 0 Then
                         On Error Resume Next
-                        If Dir(EIM_SystemFolder, vbNormal) = "" Then MkDir(EIM_SystemFolder)
+                        If Dir(EIM_SystemFolder, vbDirectory) = "" Then MkDir(EIM_SystemFolder)
                         Dim objWriter As New System.IO.StreamWriter(EIM_SystemFolder & "\Users.txt", True)
                         objWriter.WriteLine(ComboBox1.Text)
                         objWriter.Close()
@@ -125,8 +126,9 @@ Exit_the_Sub:
                     LocalUser = LocalUser & "[" & UserList & "]"
                     ComboBox1.Items.Add(UserList)
                 End If
-            Loop Until UserList Is Nothing
+            Loop Until UserList Is Nothing Or Err.Number <> 0
             objReader.Close()
+            On Error GoTo 0
         End If
 
         ActivateDeleteTemporaryInternetFilesProcess()

@@ -30,30 +30,31 @@ Public Class Form5
 
     ''' <summary>
     ''' Colours stages 1..n from the leading number of row 18. For example, "3/5" makes Label2,
-    ''' Label3 and Label4 yellow and leaves Label16 (stage 4) and Label5 (stage 5) silver.
+    ''' Label3 and Label4 yellow and leaves Label16 (stage 4) and Label5 (stage 5) silver. The empty
+    ''' marker "-" leaves all five silver.
     ''' </summary>
     Public Sub RefreshColor()
-        If inString(ListView1.Items(18).SubItems(1).Text, "/", 1) * 1 >= 1 Then
+        If Val(inString(ListView1.Items(18).SubItems(1).Text, "/", 1)) >= 1 Then
             Label2.BackColor = Color.Yellow
         Else
             Label2.BackColor = Color.Silver
         End If
-        If inString(ListView1.Items(18).SubItems(1).Text, "/", 1) * 1 >= 2 Then
+        If Val(inString(ListView1.Items(18).SubItems(1).Text, "/", 1)) >= 2 Then
             Label3.BackColor = Color.Yellow
         Else
             Label3.BackColor = Color.Silver
         End If
-        If inString(ListView1.Items(18).SubItems(1).Text, "/", 1) * 1 >= 3 Then
+        If Val(inString(ListView1.Items(18).SubItems(1).Text, "/", 1)) >= 3 Then
             Label4.BackColor = Color.Yellow
         Else
             Label4.BackColor = Color.Silver
         End If
-        If inString(ListView1.Items(18).SubItems(1).Text, "/", 1) * 1 >= 4 Then
+        If Val(inString(ListView1.Items(18).SubItems(1).Text, "/", 1)) >= 4 Then
             Label16.BackColor = Color.Yellow
         Else
             Label16.BackColor = Color.Silver
         End If
-        If inString(ListView1.Items(18).SubItems(1).Text, "/", 1) * 1 >= 5 Then
+        If Val(inString(ListView1.Items(18).SubItems(1).Text, "/", 1)) >= 5 Then
             Label5.BackColor = Color.Yellow
         Else
             Label5.BackColor = Color.Silver
@@ -140,6 +141,7 @@ Public Class Form5
                 Form1.ToolStripStatusLabel3.ForeColor = Color.Yellow
                 Form1.ToolStripStatusLabel3.Text = "สถานะดำเนินการ: บันทึกข้อมูล (" & CStr(i) & ") - ส่งข้อมูลไปยังเครื่องแม่ข่าย zenratix."
 
+                If WebBrowser2.Document.GetElementById("ControlledCode") Is Nothing Then Exit Do
                 Dim ControlledCode As String = WebBrowser2.Document.GetElementById("ControlledCode").GetAttribute("value")
                 WebBrowser2.Document.GetElementById("ApprovedCode").SetAttribute("value", ApprovedCode(ControlledCode))
 
@@ -616,7 +618,7 @@ Public Class Form5
                             ListView1.Items(15).SubItems(1).Text = ListView1.Items(15).SubItems(1).Text & ", " & inString(WebBrowser19.DocumentTitle, " ", 8)
                         End If
                     Else
-                        MsgBox("'เวลาการเชื่อมต่อ' ที่กำหนดไว้ " & ((EIM_Connect_Timeout + ((i - 1) * EIM_IncrementalStep)) * 1000) * 10 & " วินาที อาจไม่เพียงพอ", MsgBoxStyle.Exclamation, "คำเตือน: ไม่สามารถดำเนินการต่อได้!")
+                        MsgBox("'เวลาการเชื่อมต่อ' ที่กำหนดไว้ " & EIM_Connect_Timeout & " วินาที อาจไม่เพียงพอ", MsgBoxStyle.Exclamation, "คำเตือน: ไม่สามารถดำเนินการต่อได้!")
                     End If
                 Else
                     MsgBox("ไม่พบ 'ที่อยู่เครื่องแม่ข่าย zenratix.'", MsgBoxStyle.Exclamation, "คำเตือน: ไม่สามารถดำเนินการต่อได้!")
@@ -650,12 +652,13 @@ Public Class Form5
 
     ''' <summary>
     ''' Shows a control code built from bracketed fields for comparison with the server's. The
-    ''' amount goes through "* 1" first, so "1500.50" is hashed as "1500.5".
+    ''' amount (P1) goes through "* 1" first, so "1500.50" is hashed as "1500.5"; the empty marker
+    ''' "-" is hashed as it stands.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim hash As String
 
-        hash = LCase(GetHash("[" & inString(DocDetails, "^", 2) & "][" & inString(DocDetails, "^", 3) & "][" & inString(inString(DocDetails, "^", 6), " ", 1) & "][" & inString(DocDetails, "^", 7) & "][" & CType(inString(inString(DocDetails, "^", 9), " ", 1) * 1, String) & "][" & inString(DocDetails, "^", 18) & "]"))
+        hash = LCase(GetHash("[" & inString(DocDetails, "^", 2) & "][" & inString(DocDetails, "^", 3) & "][" & inString(inString(DocDetails, "^", 6), " ", 1) & "][" & inString(DocDetails, "^", 7) & "][" & If(IsNumeric(P1), CType(P1 * 1, String), P1) & "][" & inString(DocDetails, "^", 18) & "]"))
         MsgBox("รหัสจากฐานข้อมูล : " & hash, MsgBoxStyle.Information, "ข้อความ: ตรวจสอบเอกสารจากรหัสควบคุม (MD5)")
     End Sub
 End Class

@@ -101,8 +101,8 @@ Public Class Form6
         End If
     End Sub
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        ' Any runtime error, for example a missing page element, lands at AAA, which ends the
-        ' program.
+        ' Any runtime error, for example a missing page element, lands at AAA. In the agreement
+        ' that ends the program; in the calculation the error is shown and the window stays.
         On Error GoTo AAA
         If InStr(1, TargetURL, "|OTHER-AGREEMENT", CompareMethod.Binary) > 0 Then
             ' Empty identity text is taken as the user having removed it.
@@ -166,6 +166,10 @@ Public Class Form6
         End If
         Exit Sub
 AAA:
+        If InStr(1, TargetURL, "|OTHER-AGREEMENT", CompareMethod.Binary) = 0 Then
+            MsgBox(Err.Description, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "คำเตือน: ไม่สามารถดำเนินการต่อได้!")
+            Exit Sub
+        End If
         MsgBox("คุณลบข้อความยืนยันตัวบุคคลใน EULA" & Chr(13) & Chr(10) & "ดังนั้น คุณจึงถูกบังคับต้องออกจากระบบ!", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "คำเตือน: ไม่สามารถดำเนินการต่อได้!")
         DeleteTemporaryInternetFilesAfterNavigate()
         End

@@ -58,11 +58,11 @@ Public Class Form7
         If PAGE01_PenSignature = False And PAGE03_PenSignature = True Then tempCheck = "สิ่งแนบ 'รายงานปริมาณพลังงานไฟฟ้าที่ซื้อขายจริงสุทธิฯ (PAGE01)' เป็นเอกสารที่ลงนามแบบอิเล็กทรอนิกส์"
         If PAGE01_PenSignature = False And PAGE03_PenSignature = False Then tempCheck = "สิ่งแนบ 'รายงานปริมาณพลังงานไฟฟ้าที่ซื้อขายจริงสุทธิฯ (PAGE01)' และ 'รายงานเหตุการณ์ที่กระทบต่อการซื้อขายไฟฟ้าฯ (PAGE03)' เป็นเอกสารที่ลงนามแบบอิเล็กทรอนิกส์"
 
-        ' A lone "-" is a placeholder and is replaced. Any other text is kept, and the note is
+        ' A lone "-" is a placeholder and is replaced. Any other text is kept, and a note is
         ' added after " อนึ่ง ".
         If Trim(Form1.TextBox55.Text) = "-" Then
             Form1.TextBox55.Text = tempCheck
-        Else
+        ElseIf tempCheck <> "" Then
             Form1.TextBox55.Text = Form1.TextBox55.Text & " อนึ่ง " & tempCheck
         End If
 

@@ -107,7 +107,9 @@ Public Class Form8
                     Form1.ToolStripStatusLabel3.ForeColor = Color.Yellow
                     Form1.ToolStripStatusLabel3.Text = "สถานะดำเนินการ: บันทึกข้อมูล (" & i & ") - ส่งข้อมูลไปยังเครื่องแม่ข่าย zenratix."
                     ' The ControlledCode value is read again from the page just loaded on every
-                    ' attempt, so each retry sends an ApprovedCode built from that page.
+                    ' attempt, so each retry sends an ApprovedCode built from that page. A reload
+                    ' that brought no form ends the attempts.
+                    If WebBrowser18.Document.GetElementById("ControlledCode") Is Nothing Then Exit Do
                     ApprovedCodeX = WebBrowser18.Document.GetElementById("ControlledCode").GetAttribute("value")
                     WebBrowser18.Document.GetElementById("ApprovedCode").SetAttribute("value", ApprovedCode(ApprovedCodeX))
                     WebBrowser18.Document.GetElementById("YearMonth").SetAttribute("value", inString(DocDetails, "^", 2))              'ปี-เดือน

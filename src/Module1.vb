@@ -350,7 +350,7 @@ Module Module1
     ''' </summary>
     Sub WriteSystemTxt()
         On Error Resume Next
-        If Dir(EIM_SystemFolder) = "" Then MkDir(EIM_SystemFolder)
+        If Dir(EIM_SystemFolder, vbDirectory) = "" Then MkDir(EIM_SystemFolder)
 
         Dim outFile As New System.IO.StreamWriter(EIM_SystemFolder + "\Setting.txt", False)
         outFile.WriteLine("[" + AppVersion + "]")

@@ -136,6 +136,10 @@ Public Class DocumentTests
     Public Sub Form5ShowsTheServersDisclaimersAndTheControlCode()
         Using Server As New StandIn()
             IO.File.WriteAllLines(IO.Path.Combine(Server.Data, "disclaimers.txt"), {"[1] ยอดตามใบแจ้งหนี้", "[2] หักภาษี ณ ที่จ่าย"})
+            ' The second document's amount and stage are the empty marker "-".
+            Dim Documents As String = IO.Path.Combine(Server.Data, "documents.txt")
+            IO.File.WriteAllText(Documents, IO.File.ReadAllText(Documents).Replace("^1310000.00 บาท^", "^-^").Replace("^2/5^", "^-^"))
+            Dim Empty As Color() = Nothing
             Ui.Run(Sub()
                        Dim Main As Form1 = StartTests.StartForm1("sppa", "sppa1234")
                        OpenForm5(Main, 0, Sub(f)
@@ -143,13 +147,23 @@ Public Class DocumentTests
                                               f.Button1.PerformClick()
                                               f.Close()
                                           End Sub)
+                       Ui.OnForm("Form5", Sub(f)
+                                              Empty = Stages(f)
+                                              CType(f, Form5).Button1.PerformClick()
+                                              f.Close()
+                                          End Sub)
+                       Main.ListView1.Items(1).Selected = True
+                       DoubleClick(Main.ListView1)
                        Main.Close()
                    End Sub)
-            Dim Hash As String
+            Dim Hash As String, Hash2 As String
             Using Md5 = Security.Cryptography.MD5.Create()
                 Hash = String.Concat(Md5.ComputeHash(Text.Encoding.UTF8.GetBytes("[2569-11][SPPA][INV6911-001[0105551000451]][05/11/2569][1250000][OL691100001]")).Select(Function(b) b.ToString("x2")))
+                Hash2 = String.Concat(Md5.ComputeHash(Text.Encoding.UTF8.GetBytes("[2569-12][SPPA][INV6912-004[0105551000451]][07/12/2569][-][OL691200002]")).Select(Function(b) b.ToString("x2")))
             End Using
             Assert.Equal({"[1] ยอดตามใบแจ้งหนี้" & vbCrLf & "[2] หักภาษี ณ ที่จ่าย" & vbCrLf, "รหัสจากฐานข้อมูล : " & Hash}, Ui.Messages.Skip(1).Take(2))
+            Assert.Equal({S, S, S, S, S}, Empty)
+            Assert.Contains("รหัสจากฐานข้อมูล : " & Hash2, Ui.Messages)
         End Using
     End Sub
 
@@ -169,6 +183,10 @@ Public Class DocumentTests
                                               Editing.TextBox20.Text = "3/5"
                                               Editing.TextBox21.Text = "1305000.5"
                                               Editing.TextBox22.Text = "[ถูกต้อง] ผลตรวจสอบ:ตรวจแล้ว"
+                                              ' A server lost after the form page: the timeout is reported.
+                                              ALVIVIA_PPAD_ServerURL = Server.LostAfter(URL24)
+                                              Editing.Button1.PerformClick()
+                                              ALVIVIA_PPAD_ServerURL = Server.Address
                                               Editing.Button1.PerformClick()
                                           End Sub)
                        Main.ListView1.Items(1).Selected = True
@@ -179,7 +197,8 @@ Public Class DocumentTests
                    End Sub)
             Assert.Equal("แก้ไขข้อมูล #2", Title)
             Assert.Equal(IO.File.ReadAllLines(IO.Path.Combine(StandIn.Top, "stubs", "server", "data", "documents.txt")), Before)
-            Assert.Equal({"'จำนวนเงินที่ตรวจได้' ต้องเป็นตัวเลข", "คุณแน่ใจหรือไม่?", "FINISH: แก้ไขเอกสาร OL691200002 เรียบร้อย 8 รายการ"}, Ui.Messages.Skip(1))
+            Assert.Equal({"'จำนวนเงินที่ตรวจได้' ต้องเป็นตัวเลข", "คุณแน่ใจหรือไม่?", "'เวลาการเชื่อมต่อ' ที่กำหนดไว้ " & EIM_Connect_Timeout & " วินาที อาจไม่เพียงพอ",
+                          "คุณแน่ใจหรือไม่?", "FINISH: แก้ไขเอกสาร OL691200002 เรียบร้อย 8 รายการ"}, Ui.Messages.Skip(1))
             Assert.Equal({"3/5", "1,305,000.50", "[ถูกต้อง] ผลตรวจสอบ:ตรวจแล้ว"}, Record(Server, "OL691200002").Skip(19).Take(3))
         End Using
     End Sub
@@ -243,7 +262,15 @@ Public Class DocumentTests
                        Assert.True(Main.Button49.Enabled)
 
                        Main.ComboBox16.SelectedItem = "2569-11"
-                       Ui.OnForm("Form6", Sub(f) CType(f, Form6).Button1.PerformClick())
+                       Ui.OnForm("Form6", Sub(f)
+                                              ' A value typed over in the page is no number: the error is shown and the window stays.
+                                              Dim Page As HtmlDocument = CType(f, Form6).WebBrowser1.Document, Energy As String = Page.GetElementById("CalEnergy_PK").GetAttribute("value")
+                                              Page.GetElementById("CalEnergy_PK").SetAttribute("value", "ไม่ทราบ")
+                                              CType(f, Form6).Button1.PerformClick()
+                                              Assert.True(f.Visible)
+                                              Page.GetElementById("CalEnergy_PK").SetAttribute("value", Energy)
+                                              CType(f, Form6).Button1.PerformClick()
+                                          End Sub)
                        Main.Button49.PerformClick()
                        Assert.Equal(HTTP_Prefix & ALVIVIA_PPAD_ServerURL & URL25 & "|CALCULATIONS=2569-11/SPPA[ไฟฟ้า][SPP Non firm]", TargetURL)
                        Assert.Equal({"5070484.98", "1523400.125", "บาท", "7"}, {Main.TextBox54.Text, Main.TextBox70.Text, Main.ComboBox30.Text, Main.ComboBox17.Text})
@@ -253,7 +280,9 @@ Public Class DocumentTests
                        Main.Close()
                    End Sub)
             Dim Ask As String = "ระบบจะไม่ให้แก้ไขค่าในช่อง 'จำนวนเงินค่าสินค้า' อีกต่อไป, คุณแน่ใจหรือไม่?"
-            Assert.Equal({Ask, "คุณยังไม่ได้แจ้งปริมาณพลังงานไฟฟ้าต่อ zenratix. ในระบบ ALVIVIA Web Confirm", Ask, "คุณต้องการกำหนดค่า %VAT เท่ากับ 7 หรือไม่?"}, Ui.Messages.Skip(1))
+            Assert.Equal({Ask, "คุณยังไม่ได้แจ้งปริมาณพลังงานไฟฟ้าต่อ zenratix. ในระบบ ALVIVIA Web Confirm", Ask}, Ui.Messages.Skip(1).Take(3))
+            Assert.Contains("ไม่ทราบ", Ui.Messages(4))
+            Assert.Equal({Ask, "คุณต้องการกำหนดค่า %VAT เท่ากับ 7 หรือไม่?"}, Ui.Messages.Skip(5))
         End Using
     End Sub
 

@@ -58,8 +58,8 @@ Public Class FormRulesTests
         For Each c In {("PAGE01", "01,08.10,01,09.15,Main,ปรับแต่ง,;", "ข้อมูล #2 ไม่ถูกต้อง"),
                        ("PAGE01", "01,08.00,30,09.15,Main,ปรับแต่ง,;", "ข้อมูล #3 ไม่ถูกต้อง"),
                        ("PAGE01", "02,08.00,01,09.15,Main,ปรับแต่ง,;", "ข้อมูล #1 - #4 ไม่ถูกต้อง"),
-                       ("PAGE01", "01,08.00,01,09.15,Main,ซ่อม,;", "ข้อมูล #6 ไม่ถูกต้อง"),
-                       ("PAGE03", "01,08.00,01,09.15,X,DDTT,;", "ข้อมูล #5 ไม่ถูกต้อง"),
+                       ("PAGE01", "01,08.00,01,09.15,Main,ผิดปกติ,;", "ข้อมูล #6 ไม่ถูกต้อง"),
+                       ("PAGE03", "01,08.00,01,09.15,,DDTT,;", "ข้อมูล #5 ไม่ถูกต้อง"),
                        ("PAGE03", "01,08.00,01,09.15,M,DDTT;", "รูปแบบไม่ถูกต้อง")}
             WithForm12(c.Item1, Sub()
                 idoc_public = ""
@@ -116,6 +116,14 @@ Public Class FormRulesTests
                 f.RadioButton2.Checked = True
                 f.Button7.PerformClick()
                 Assert.True(ModifiedApplication)
+                Assert.Equal("หมายเหตุ อนึ่ง " & Note, F1.TextBox55.Text)
+
+                ' Both pages signed by pen: no note, and the text stays as it is.
+                F1.TextBox50.Text = "SPPA : SPP Firm"
+                f = Forms.Form7
+                f.Show()
+                f.TextBox52.Text = "A2" : f.RadioButton1.Checked = True : f.RadioButton3.Checked = True
+                f.Button7.PerformClick()
                 Assert.Equal("หมายเหตุ อนึ่ง " & Note, F1.TextBox55.Text)
             End Sub)
             Assert.Equal({Symbols, Symbols, "เลขที่ใบกำกับภาษี: จำนวนอักขระต้องไม่เกิน 15 ตัวอักษร",

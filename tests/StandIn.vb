@@ -9,6 +9,7 @@ Public Class StandIn
     Public Shared ReadOnly Top As String = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", ".."))
     Public ReadOnly Folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "eim-test-" & Guid.NewGuid().ToString("N"))
     Public ReadOnly Data As String = IO.Path.Combine(Folder, "data")
+    Public ReadOnly Address As String
     Private ReadOnly Server As Process
 
     Public Sub New()
@@ -45,7 +46,8 @@ Public Class StandIn
             End Try
         Loop
 
-        EIM.Module1.ALVIVIA_PPAD_ServerURL = "127.0.0.1:" & Port
+        Address = "127.0.0.1:" & Port
+        EIM.Module1.ALVIVIA_PPAD_ServerURL = Address
         EIM.Module1.EIM_SystemFolder = IO.Path.Combine(Folder, "System")
         EIM.Module1.Folder_DAT_History = IO.Path.Combine(Folder, "History")
         EIM.Module1.RandomToken = ""
@@ -60,6 +62,26 @@ Public Class StandIn
         Dim Path As String = IO.Path.Combine(Data, FileName)
         If Not IO.File.Exists(Path) Then Return New String() {}
         Return IO.File.ReadAllLines(Path)
+    End Function
+
+    ''' <summary>
+    ''' Serves this server's page at Path once, from a port of its own, and then refuses: a server
+    ''' lost after its form page. Returns the address for ALVIVIA_PPAD_ServerURL.
+    ''' </summary>
+    Public Function LostAfter(ByVal Path As String) As String
+        Dim Page As Byte() = New Net.WebClient().DownloadData(EIM.Module1.HTTP_Prefix & Address & Path)
+        Dim Listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        Listener.Start()
+        Threading.Tasks.Task.Run(Sub()
+                                     Using Client As Net.Sockets.TcpClient = Listener.AcceptTcpClient(), Stream As IO.Stream = Client.GetStream()
+                                         Dim Reader As New IO.StreamReader(Stream)
+                                         Do While Reader.ReadLine() <> "" : Loop
+                                         Dim Head As Byte() = Text.Encoding.ASCII.GetBytes("HTTP/1.0 200 OK" & vbCrLf & "Content-Type: text/html; charset=utf-8" & vbCrLf & "Content-Length: " & Page.Length & vbCrLf & vbCrLf)
+                                         Stream.Write(Head, 0, Head.Length) : Stream.Write(Page, 0, Page.Length)
+                                     End Using
+                                     Listener.Stop()
+                                 End Sub)
+        Return "127.0.0.1:" & CType(Listener.LocalEndpoint, Net.IPEndPoint).Port
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose

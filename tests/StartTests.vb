@@ -8,10 +8,11 @@ Imports EIM.Module1
 <Collection("UI")>
 Public Class StartTests
     ''' <summary>
-    ''' Opens Form1; Form2 gets the logins in turn, the agreement is accepted and the news closed.
+    ''' Opens Form1; Form2 gets the logins in turn (none: the test's own action), the agreement is
+    ''' accepted and the news closed.
     ''' </summary>
     Friend Shared Function StartForm1(ByVal ParamArray Logins() As String) As Form1
-        Ui.OnForm("Form2", Sub(f)
+        If Logins.Length > 0 Then Ui.OnForm("Form2", Sub(f)
                                Dim Login As Form2 = f
                                For i As Integer = 0 To Logins.Length - 2 Step 2
                                    Login.ComboBox1.Text = Logins(i) : Login.TextBox4.Text = Logins(i + 1)
@@ -58,13 +59,28 @@ Public Class StartTests
     <Fact>
     Public Sub SixDigitUserLogsInWithPlainPassword()
         Using Server As New StandIn()
-            Ui.Run(Sub()
-                       Dim Main As Form1 = StartForm1("123456", "654321")
-                       Assert.Equal("123456", Main.TextBox3.Text)
-                       Assert.Equal("มานี", Main.TextBox7.Text)
-                       Assert.Contains("|rdiIN|", SelectedUserText)
-                       Main.Close()
-                   End Sub)
+            ' Users.txt held open by another writer cannot be read, and Form2 goes on without it.
+            IO.Directory.CreateDirectory(EIM_SystemFolder)
+            Using Held As New IO.FileStream(EIM_SystemFolder & "\Users.txt", IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.None)
+                Ui.Run(Sub()
+                           ' The server is lost after the form page: the retry finds no form and
+                           ' the timeout is reported; the next try logs in.
+                           Ui.OnForm("Form2", Sub(f)
+                                                  Dim Login As Form2 = f
+                                                  Login.ComboBox1.Text = "123456" : Login.TextBox4.Text = "654321"
+                                                  ALVIVIA_PPAD_ServerURL = Server.LostAfter(URL30)
+                                                  Login.Button7.PerformClick()
+                                                  ALVIVIA_PPAD_ServerURL = Server.Address
+                                                  Login.Button7.PerformClick()
+                                              End Sub)
+                           Dim Main As Form1 = StartForm1()
+                           Assert.Equal("123456", Main.TextBox3.Text)
+                           Assert.Equal("มานี", Main.TextBox7.Text)
+                           Assert.Contains("|rdiIN|", SelectedUserText)
+                           Main.Close()
+                       End Sub)
+            End Using
+            Assert.Equal("'เวลาการเชื่อมต่อ' ที่กำหนดไว้ " & EIM_Connect_Timeout & " วินาที อาจไม่เพียงพอ", Ui.Messages(0))
         End Using
     End Sub
 

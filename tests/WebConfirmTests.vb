@@ -122,12 +122,18 @@ Public Class WebConfirmTests
                                             FillPage01(g, "1400000.25")
                                             g.TextBox2.Text = "ปรับ'ปรุง"
                                             g.Button1.PerformClick()
+                                            ' A "," in a row's meter text would shift the row's fields.
+                                            g.TextBox2.Text = "ปรับปรุง"
+                                            g.ComboBox3.Text = "05" : g.ComboBox4.Text = "08.00" : g.ComboBox5.Text = "05" : g.ComboBox6.Text = "09.15"
+                                            g.TextBox10.Text = "Main,Back" : g.ComboBox9.Text = "ปรับแต่ง"
+                                            g.Button3.PerformClick()
+                                            g.Button1.PerformClick()
                                             Assert.True(g.Visible)
                                         End Sub)
                        Main.Button27.PerformClick()
                        Main.Close()
                    End Sub)
-            Assert.Equal("ข้อกำหนดข้อมูล: ห้ามวรรค, ห้ามแท็ป และห้ามอักขระ \|^'""""", Ui.Messages.Last())
+            Assert.Equal(2, Ui.Messages.Where(Function(m) m = "ข้อกำหนดข้อมูล: ห้ามวรรค, ห้ามแท็ป และห้ามอักขระ \|^'""""").Count())
             Assert.Equal(3, Server.DataLines("reports.txt").Count(Function(l) l.StartsWith("SP")))
         End Using
     End Sub
@@ -177,7 +183,19 @@ Public Class WebConfirmTests
                        OnForm("Form11", Sub(f)
                                             Dim g As Form11 = f
                                             Assert.Equal({"PAGE03", "Waiting", "02,09,16,23,30", "แก้ไข"}, {g.Label10.Text, g.Label11.Text, g.TextBox1.Text, mode_public})
+                                            ' A row edited to one character, or with an empty event, is refused.
+                                            Dim Typed As New Queue(Of String)({"x", "05,08.00,05,16.00,,DDTT,;"})
+                                            Ui.OnForm("", Sub(b)
+                                                              b.Controls.OfType(Of TextBox).First().Text = If(Typed.Count > 0, Typed.Dequeue(), "YES")
+                                                              CType(b.AcceptButton, Button).PerformClick()
+                                                          End Sub)
+                                            g.ListView2.FocusedItem = g.ListView2.Items(0)
+                                            Handler(g, "ListView2_DoubleClick") : Handler(g, "ListView2_DoubleClick")
                                             g.TextBox1.Text = "02,09,16,23" : g.TextBox2.Text = "หยุดวันที่ 30"
+                                            ' A server lost after the form page: the timeout is reported.
+                                            ALVIVIA_PPAD_ServerURL = Server.LostAfter(URL35)
+                                            g.Button4.PerformClick()
+                                            ALVIVIA_PPAD_ServerURL = Server.Address
                                             g.Button4.PerformClick()
                                         End Sub)
                        Main.ListView2.Items(1).Selected = True
@@ -187,7 +205,8 @@ Public Class WebConfirmTests
                        Assert.Equal(Color.Cyan, Main.ListView2.Items(1).BackColor)
                        Main.Close()
                    End Sub)
-            Assert.Equal("FINISH: บันทึกเอกสาร WC000002 เรียบร้อย", Ui.Messages.Last())
+            Assert.Equal({"ตรวจพบรูปแบบไม่ถูกต้อง", "ตรวจพบข้อมูล #5 ไม่ถูกต้อง", "คุณแน่ใจหรือไม่?", "'เวลาการเชื่อมต่อ' ที่กำหนดไว้ " & EIM_Connect_Timeout & " วินาที อาจไม่เพียงพอ",
+                          "คุณแน่ใจหรือไม่?", "FINISH: บันทึกเอกสาร WC000002 เรียบร้อย"}, Ui.Messages.Skip(1))
             Dim Report As String() = Stored(Server, "WC000002")
             Assert.Equal({"02,09,16,23", "05,08.00,05,16.00,M,DDTT,;", "หยุดวันที่ 30", "สมชาย;ผู้จัดการโรงไฟฟ้า", "Waiting"}, {Report(8), Report(9), Report(10), Report(11), Report(13)})
             Assert.EndsWith(" แก้ไข (Waiting) โดย สมชาย;", Report(19))
@@ -331,12 +350,22 @@ Public Class WebConfirmTests
                                             g.Button1.PerformClick()
                                             g.ComboBox1.Text = "SPPB" : g.TextBox1.Text = "5"
                                             g.Button1.PerformClick()
+                                            ' A server lost after the form page: both pages report the timeout.
+                                            g.ComboBox1.Text = "SPPA"
+                                            ALVIVIA_PPAD_ServerURL = Server.LostAfter(URL33)
+                                            g.Button1.PerformClick()
+                                            g.TabControl1.SelectTab(1)
+                                            g.ComboBox14.Text = "SPPA" : g.ComboBox13.Text = "2569-12" : g.TextBox9.Text = "06"
+                                            ALVIVIA_PPAD_ServerURL = Server.LostAfter(URL33)
+                                            g.Button6.PerformClick()
+                                            ALVIVIA_PPAD_ServerURL = Server.Address
                                             Assert.True(g.Visible)
                                         End Sub)
                        Main.Button27.PerformClick()
                        Main.Close()
                    End Sub)
             Assert.Equal({"ERROR: ปริมาณพลังงานไฟฟ้าต้องเป็นตัวเลข!", "ERROR: ไม่มีสิทธิรายงานของ SPPB!"}, Ui.Messages.Where(Function(m) m.StartsWith("ERROR")))
+            Assert.Equal(2, Ui.Messages.Where(Function(m) m = "'เวลาการเชื่อมต่อ' ที่กำหนดไว้ " & EIM_Connect_Timeout & " วินาที อาจไม่เพียงพอ").Count())
             Assert.Equal(3, Server.DataLines("reports.txt").Count(Function(l) l.StartsWith("SP")))
         End Using
     End Sub

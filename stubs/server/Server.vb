@@ -488,7 +488,8 @@ Module Server
         For i = 0 To docs.Count - 1
             Dim f = docs(i).Split("^"c)
             If f(0) = V("YearMonth") AndAlso f(1) = V("VendorSymbol") AndAlso f(3) = V("DocType") AndAlso f(6) = V("Product") AndAlso
-               Num(f(7).Split(" "c)(0), x) AndAlso Num(V("GrossAmount"), g) AndAlso x = g AndAlso (f(16) = code OrElse f(17) = code) Then
+               (f(7).Split(" "c)(0) = V("GrossAmount") OrElse Num(f(7).Split(" "c)(0), x) AndAlso Num(V("GrossAmount"), g) AndAlso x = g) AndAlso
+               (f(16) = code OrElse f(17) = code) Then
                 If hit >= 0 Then Return Er("พบเอกสารตรงเงื่อนไขมากกว่าหนึ่งรายการ")
                 hit = i
             End If
