@@ -311,9 +311,10 @@ Public Class Form11
                         GoTo v_Err
                     Else
                         ' Only the ";" is dropped, so the text still ends in "," when the fields
-                        ' are counted. The seventh column (pin) is not part of the input.
+                        ' are counted. The seventh column (pin) is not part of the input. A ";" left
+                        ' inside a field would split the row when it is read back.
                         sChange = Mid(sChange, 1, Len(sChange) - 1)
-                        If InStr(1, sChange, ",") = 0 Or maxColumn(sChange, ",") <> 6 Then
+                        If InStr(1, sChange, ",") = 0 Or maxColumn(sChange, ",") <> 6 Or InStr(1, sChange, ";") > 0 Then
                             sError = "รูปแบบไม่ถูกต้อง"
                             GoTo v_Err
                         Else

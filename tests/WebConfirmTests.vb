@@ -178,17 +178,28 @@ Public Class WebConfirmTests
     <Fact>
     Public Sub Form11SavesAProducerEdit()
         Using Server As New StandIn()
+            ' WC000001 is still open to its producer here, for a PAGE01 row.
+            Dim Reports As String = IO.Path.Combine(Server.Data, "reports.txt")
+            IO.File.WriteAllText(Reports, IO.File.ReadAllText(Reports).Replace("^Accept^418203^", "^Waiting^418203^"))
             Ui.Run(Sub()
                        Dim Main As Form1 = Start("sppa", "sppa1234")
+                       ' Row edits are refused with a ";" in the meter text, as one character, or
+                       ' with an empty event.
+                       Dim Typed As New Queue(Of String)({"01,00.00,01,08.30,M;01,ปรับแต่ง,;", "x", "05,08.00,05,16.00,,DDTT,;"})
+                       Ui.OnForm("", Sub(b)
+                                         b.Controls.OfType(Of TextBox).First().Text = If(Typed.Count > 0, Typed.Dequeue(), "YES")
+                                         CType(b.AcceptButton, Button).PerformClick()
+                                     End Sub)
+                       OnForm("Form11", Sub(f)
+                                            CType(f, Form11).ListView2.FocusedItem = CType(f, Form11).ListView2.Items(0)
+                                            Handler(f, "ListView2_DoubleClick")
+                                        End Sub)
+                       Main.ListView2.Items(0).Selected = True
+                       Main.Button25.PerformClick()
+                       Main.ListView2.Items(0).Selected = False
                        OnForm("Form11", Sub(f)
                                             Dim g As Form11 = f
                                             Assert.Equal({"PAGE03", "Waiting", "02,09,16,23,30", "แก้ไข"}, {g.Label10.Text, g.Label11.Text, g.TextBox1.Text, mode_public})
-                                            ' A row edited to one character, or with an empty event, is refused.
-                                            Dim Typed As New Queue(Of String)({"x", "05,08.00,05,16.00,,DDTT,;"})
-                                            Ui.OnForm("", Sub(b)
-                                                              b.Controls.OfType(Of TextBox).First().Text = If(Typed.Count > 0, Typed.Dequeue(), "YES")
-                                                              CType(b.AcceptButton, Button).PerformClick()
-                                                          End Sub)
                                             g.ListView2.FocusedItem = g.ListView2.Items(0)
                                             Handler(g, "ListView2_DoubleClick") : Handler(g, "ListView2_DoubleClick")
                                             g.TextBox1.Text = "02,09,16,23" : g.TextBox2.Text = "หยุดวันที่ 30"
@@ -205,7 +216,7 @@ Public Class WebConfirmTests
                        Assert.Equal(Color.Cyan, Main.ListView2.Items(1).BackColor)
                        Main.Close()
                    End Sub)
-            Assert.Equal({"ตรวจพบรูปแบบไม่ถูกต้อง", "ตรวจพบข้อมูล #5 ไม่ถูกต้อง", "คุณแน่ใจหรือไม่?", "'เวลาการเชื่อมต่อ' ที่กำหนดไว้ " & EIM_Connect_Timeout & " วินาที อาจไม่เพียงพอ",
+            Assert.Equal({"ตรวจพบรูปแบบไม่ถูกต้อง", "ตรวจพบรูปแบบไม่ถูกต้อง", "ตรวจพบข้อมูล #5 ไม่ถูกต้อง", "คุณแน่ใจหรือไม่?", "'เวลาการเชื่อมต่อ' ที่กำหนดไว้ " & EIM_Connect_Timeout & " วินาที อาจไม่เพียงพอ",
                           "คุณแน่ใจหรือไม่?", "FINISH: บันทึกเอกสาร WC000002 เรียบร้อย"}, Ui.Messages.Skip(1))
             Dim Report As String() = Stored(Server, "WC000002")
             Assert.Equal({"02,09,16,23", "05,08.00,05,16.00,M,DDTT,;", "หยุดวันที่ 30", "สมชาย;ผู้จัดการโรงไฟฟ้า", "Waiting"}, {Report(8), Report(9), Report(10), Report(11), Report(13)})
