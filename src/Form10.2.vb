@@ -239,8 +239,8 @@ Partial Public Class Form10
         CountError += Form1.CheckErrorInputOracle(TextBox2.Text, True)
         CountError += Form1.CheckErrorInputOracle(TextBox3.Text, True)
         CountError += Form1.CheckErrorInputOracle(TextBox4.Text, True)
-        ' A row keeps its six fields and its closing ";" only when the free text holds no ",", ";"
-        ' or any of those characters. The blank placeholder passes.
+        ' Each row must still hold six fields and one closing ";" (a "," or ";" typed in its free
+        ' text breaks that) and none of the characters above. The blank placeholder passes.
         For Each Row As String In ListBox1.Items
             CountError += Form1.CheckErrorInputOracle(Row, False)
             If Row <> "" And (maxColumn(Row, ",") <> 7 Or InStr(1, Row, ";") <> Len(Row)) Then CountError += 1

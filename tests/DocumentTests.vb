@@ -264,7 +264,8 @@ Public Class DocumentTests
                        Main.ComboBox16.SelectedItem = "2569-11"
                        Ui.OnForm("Form6", Sub(f)
                                               ' A value typed over in the page is no number: the error is shown and the window stays.
-                                              Dim Page As HtmlDocument = CType(f, Form6).WebBrowser1.Document, Energy As String = Page.GetElementById("CalEnergy_PK").GetAttribute("value")
+                                              Dim Page As HtmlDocument = CType(f, Form6).WebBrowser1.Document
+                                              Dim Energy As String = Page.GetElementById("CalEnergy_PK").GetAttribute("value")
                                               Page.GetElementById("CalEnergy_PK").SetAttribute("value", "ไม่ทราบ")
                                               CType(f, Form6).Button1.PerformClick()
                                               Assert.True(f.Visible)

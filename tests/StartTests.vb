@@ -12,13 +12,15 @@ Public Class StartTests
     ''' accepted and the news closed.
     ''' </summary>
     Friend Shared Function StartForm1(ByVal ParamArray Logins() As String) As Form1
-        If Logins.Length > 0 Then Ui.OnForm("Form2", Sub(f)
-                               Dim Login As Form2 = f
-                               For i As Integer = 0 To Logins.Length - 2 Step 2
-                                   Login.ComboBox1.Text = Logins(i) : Login.TextBox4.Text = Logins(i + 1)
-                                   Login.Button7.PerformClick()
-                               Next
-                           End Sub)
+        If Logins.Length > 0 Then
+            Ui.OnForm("Form2", Sub(f)
+                                   Dim Login As Form2 = f
+                                   For i As Integer = 0 To Logins.Length - 2 Step 2
+                                       Login.ComboBox1.Text = Logins(i) : Login.TextBox4.Text = Logins(i + 1)
+                                       Login.Button7.PerformClick()
+                                   Next
+                               End Sub)
+        End If
         Ui.OnForm("Form6", Sub(f)
                                If InStr(TargetURL, "|OTHER-AGREEMENT") > 0 Then CType(f, Form6).Button1.PerformClick() Else f.Close()
                            End Sub)

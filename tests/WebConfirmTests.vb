@@ -191,8 +191,9 @@ Public Class WebConfirmTests
                                          CType(b.AcceptButton, Button).PerformClick()
                                      End Sub)
                        OnForm("Form11", Sub(f)
-                                            CType(f, Form11).ListView2.FocusedItem = CType(f, Form11).ListView2.Items(0)
-                                            Handler(f, "ListView2_DoubleClick")
+                                            Dim g As Form11 = f
+                                            g.ListView2.FocusedItem = g.ListView2.Items(0)
+                                            Handler(g, "ListView2_DoubleClick")
                                         End Sub)
                        Main.ListView2.Items(0).Selected = True
                        Main.Button25.PerformClick()
