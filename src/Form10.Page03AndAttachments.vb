@@ -48,11 +48,9 @@ Partial Public Class Form10
                     Form1.ToolStripStatusLabel3.Text = "สถานะดำเนินการ: -"
                     Exit Sub
                 Else
-                    Dim ConfirmDialog2 As String = ""
-                    ConfirmDialog2 = InputBox("กรุณาพิมพ์: YES", "ข้อความ: ยืนยันเพื่อการดำเนินการต่อไป")
                     ' Only the exact text "YES" continues. Cancel gives "", and lower case or any
                     ' other text stops here.
-                    If ConfirmDialog2 = "YES" Then
+                    If InputBox("กรุณาพิมพ์: YES", "ข้อความ: ยืนยันเพื่อการดำเนินการต่อไป") = "YES" Then
                     Else
                         Form1.ToolStripStatusLabel3.ForeColor = Color.Black
                         Form1.ToolStripStatusLabel3.Text = "สถานะดำเนินการ: -"
@@ -110,14 +108,14 @@ Partial Public Class Form10
                     Form1.ToolStripStatusLabel3.ForeColor = Color.Yellow
                     Form1.ToolStripStatusLabel3.Text = "สถานะดำเนินการ: บันทึกข้อมูล (" & i & ") - ส่งข้อมูลไปยังเครื่องแม่ข่าย กฟผ."
 
-                    Dim TargetCode As String
+                    Dim ControlledCode As String
 
                     ' ControlledCode is read again on every pass because the page is reloaded
                     ' between attempts. ApprovedCode must be derived from the code on the page
                     ' that is actually submitted. A reload that brought no form ends the attempts.
                     If WebBrowser10.Document.GetElementById("ControlledCode") Is Nothing Then Exit Do
-                    TargetCode = WebBrowser10.Document.GetElementById("ControlledCode").GetAttribute("value")
-                    WebBrowser10.Document.GetElementById("ApprovedCode").SetAttribute("value", ApprovedCode(TargetCode))
+                    ControlledCode = WebBrowser10.Document.GetElementById("ControlledCode").GetAttribute("value")
+                    WebBrowser10.Document.GetElementById("ApprovedCode").SetAttribute("value", ApprovedCode(ControlledCode))
 
                     WebBrowser10.Document.GetElementById("SPPSymbol").SetAttribute("value", ComboBox14.Text)
 
@@ -374,7 +372,7 @@ Partial Public Class Form10
             If WebBrowser19.DocumentTitle = "EIM" Then
 
                 Dim i As Integer
-                Dim DocumentCode, UploadedFiles As String
+                Dim ControlledCode, UploadedFiles As String
 
                 Dim RandomDocNumber As String
                 Randomize()
@@ -403,8 +401,8 @@ Partial Public Class Form10
                     Form1.ToolStripStatusLabel3.ForeColor = Color.Yellow
                     Form1.ToolStripStatusLabel3.Text = "สถานะดำเนินการ: บันทึกข้อมูล (" & i & ") - ส่งข้อมูลไปยังเครื่องแม่ข่าย กฟผ."
 
-                    DocumentCode = WebBrowser19.Document.GetElementById("ControlledCode").GetAttribute("value")
-                    WebBrowser19.Document.GetElementById("ApprovedCode").SetAttribute("value", ApprovedCode(DocumentCode))
+                    ControlledCode = WebBrowser19.Document.GetElementById("ControlledCode").GetAttribute("value")
+                    WebBrowser19.Document.GetElementById("ApprovedCode").SetAttribute("value", ApprovedCode(ControlledCode))
 
                     ' ระบุปี-เดือน
                     WebBrowser19.Document.GetElementById("YearMonth").SetAttribute("value", ComboBox2.Text)

@@ -296,7 +296,7 @@ Partial Public Class Form10
                 DataDetails = DataDetails & TextBox3.Text & ";" & TextBox4.Text & "\"
                 DataDetails = DataDetails & TextBox67.Text
                 Dim i As Integer = 1
-                Dim AppCode As String
+                Dim ControlledCode As String
                 Do
                     Form1.ToolStripStatusLabel3.ForeColor = Color.Yellow
                     Form1.ToolStripStatusLabel3.Text = "สถานะดำเนินการ: บันทึกข้อมูล (" & i & ") - ส่งข้อมูลไปยังเครื่องแม่ข่าย กฟผ."
@@ -304,8 +304,8 @@ Partial Public Class Form10
                     ' derived from it, so it must never be reused from an earlier attempt. A reload
                     ' that brought no form ends the attempts.
                     If WebBrowser10.Document.GetElementById("ControlledCode") Is Nothing Then Exit Do
-                    AppCode = WebBrowser10.Document.GetElementById("ControlledCode").GetAttribute("value")
-                    WebBrowser10.Document.GetElementById("ApprovedCode").SetAttribute("value", ApprovedCode(AppCode))
+                    ControlledCode = WebBrowser10.Document.GetElementById("ControlledCode").GetAttribute("value")
+                    WebBrowser10.Document.GetElementById("ApprovedCode").SetAttribute("value", ApprovedCode(ControlledCode))
                     WebBrowser10.Document.GetElementById("SPPSymbol").SetAttribute("value", ComboBox1.Text)
                     WebBrowser10.Document.GetElementById("DataDetails").SetAttribute("value", DataDetails)
                     ' The flag is cleared before the click so the following Wait cannot end early

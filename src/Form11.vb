@@ -606,23 +606,23 @@ v_Err:
                     MsgBox(WebBrowser1.DocumentTitle, MsgBoxStyle.Exclamation, "คำเตือน: ไม่สามารถดำเนินการต่อได้!")
                 ElseIf InStr(1, WebBrowser1.DocumentTitle, "FINISH:") > 0 Then
                     MsgBox(inString(WebBrowser1.DocumentTitle, "|", 1), MsgBoxStyle.Information, "ข้อความ: แจ้งจากเครื่องแม่ข่าย zenratix.")
-                    Dim X As Integer
+                    Dim RowIndex As Integer
                     ' The first DocDetails field is the 1-based position of this document in
                     ' Form1.ListView2. That row is updated in place instead of the list being
                     ' reloaded.
-                    X = inString(DocDetails, "^", 1) * 1 - 1
-                    Form1.ListView2.Items.Item(X).BackColor = Color.Cyan
+                    RowIndex = inString(DocDetails, "^", 1) * 1 - 1
+                    Form1.ListView2.Items.Item(RowIndex).BackColor = Color.Cyan
                     If user_public = "SPPX" Then
-                        Form1.ListView2.Items.Item(X).SubItems.Item(5).Text = Form1.TextBox7.Text
+                        Form1.ListView2.Items.Item(RowIndex).SubItems.Item(5).Text = Form1.TextBox7.Text
                         ' The third "|" part of the FINISH title is cut at its first space before
                         ' it is shown.
-                        Form1.ListView2.Items.Item(X).SubItems.Item(6).Text = inString(inString(WebBrowser1.DocumentTitle, "|", 3), " ", 1)
+                        Form1.ListView2.Items.Item(RowIndex).SubItems.Item(6).Text = inString(inString(WebBrowser1.DocumentTitle, "|", 3), " ", 1)
                     Else
-                        Form1.ListView2.Items.Item(X).SubItems.Item(7).Text = Label11.Text
-                        Form1.ListView2.Items.Item(X).SubItems.Item(8).Text = Form1.TextBox7.Text
-                        Form1.ListView2.Items.Item(X).SubItems.Item(9).Text = inString(inString(WebBrowser1.DocumentTitle, "|", 3), " ", 1)
-                        Form1.ListView2.Items.Item(X).SubItems.Item(10).Text = inString(WebBrowser1.DocumentTitle, "|", 4)
-                        Form1.ListView2.Items.Item(X).SubItems.Item(11).Text = inString(WebBrowser1.DocumentTitle, "|", 5)
+                        Form1.ListView2.Items.Item(RowIndex).SubItems.Item(7).Text = Label11.Text
+                        Form1.ListView2.Items.Item(RowIndex).SubItems.Item(8).Text = Form1.TextBox7.Text
+                        Form1.ListView2.Items.Item(RowIndex).SubItems.Item(9).Text = inString(inString(WebBrowser1.DocumentTitle, "|", 3), " ", 1)
+                        Form1.ListView2.Items.Item(RowIndex).SubItems.Item(10).Text = inString(WebBrowser1.DocumentTitle, "|", 4)
+                        Form1.ListView2.Items.Item(RowIndex).SubItems.Item(11).Text = inString(WebBrowser1.DocumentTitle, "|", 5)
                     End If
                     Form1.ToolStripStatusLabel3.ForeColor = Color.Black
                     Form1.ToolStripStatusLabel3.Text = "สถานะดำเนินการ: -"

@@ -47,33 +47,33 @@ Public Class Form12
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         Dim mtmp As String
-        Dim iCount, itmp, idtmp, iVal, imm As Integer
-        Dim sTot, sRet, serr, mdata As String
-        Dim sd1, sh1, sd2, sh2, sdtls, sdta, sres, sdttt As String
-        sTot = "" : serr = "" : sRet = "" : mdata = "" : imm = 0
-        sres = "" : sdttt = ""
+        Dim iCount, itmp, iMonth, iYear, iDayPerMonth As Integer
+        Dim sTot, sRet, serr As String
+        Dim sd1, sh1, sd2, sh2, sdtls, sdta As String
+        sTot = "" : serr = "" : sRet = "" : iDayPerMonth = 0
         sd1 = "" : sh1 = "" : sd2 = "" : sh2 = "" : sdtls = "" : sdta = ""
         ' The first '-' field less 543 is the year used for the February leap test. The second
-        ' field is the month. A month outside 1-12 leaves imm at 0, so every day check fails.
-        iVal = inString(work_public, "-", 1) * 1 - 543 : idtmp = inString(work_public, "-", 2) * 1
-        Select Case idtmp
-            Case 1 : imm = 31
+        ' field is the month. A month outside 1-12 leaves iDayPerMonth at 0, so every day check
+        ' fails.
+        iYear = inString(work_public, "-", 1) * 1 - 543 : iMonth = inString(work_public, "-", 2) * 1
+        Select Case iMonth
+            Case 1 : iDayPerMonth = 31
             Case 2
-                If (iVal Mod 4) = 0 Then
-                    imm = 29
+                If (iYear Mod 4) = 0 Then
+                    iDayPerMonth = 29
                 Else
-                    imm = 28
+                    iDayPerMonth = 28
                 End If
-            Case 3 : imm = 31
-            Case 4 : imm = 30
-            Case 5 : imm = 31
-            Case 6 : imm = 30
-            Case 7 : imm = 31
-            Case 8 : imm = 31
-            Case 9 : imm = 30
-            Case 10 : imm = 31
-            Case 11 : imm = 30
-            Case 12 : imm = 31
+            Case 3 : iDayPerMonth = 31
+            Case 4 : iDayPerMonth = 30
+            Case 5 : iDayPerMonth = 31
+            Case 6 : iDayPerMonth = 30
+            Case 7 : iDayPerMonth = 31
+            Case 8 : iDayPerMonth = 31
+            Case 9 : iDayPerMonth = 30
+            Case 10 : iDayPerMonth = 31
+            Case 11 : iDayPerMonth = 30
+            Case 12 : iDayPerMonth = 31
         End Select
         ' Entries are split on ';' only, so line breaks typed in the box (CR LF, or LF alone) are
         ' dropped here.
@@ -107,7 +107,7 @@ Public Class Form12
                                 serr = "ข้อมูล #1 ไม่ถูกต้อง"
                             Else
                                 ' Days run from 01 to the month's last day, 2 digits each.
-                                If (sd1 * 1) < 1 Or (sd1 * 1) > imm Then
+                                If (sd1 * 1) < 1 Or (sd1 * 1) > iDayPerMonth Then
                                     serr = "ข้อมูล #1 ไม่ถูกต้อง"
                                 End If
                             End If
@@ -137,7 +137,7 @@ Public Class Form12
                             If Not IsNumeric(sd2) Then
                                 serr = "ข้อมูล #3 ไม่ถูกต้อง"
                             Else
-                                If (sd2 * 1) < 1 Or (sd2 * 1) > imm Then
+                                If (sd2 * 1) < 1 Or (sd2 * 1) > iDayPerMonth Then
                                     serr = "ข้อมูล #3 ไม่ถูกต้อง"
                                 End If
                             End If

@@ -3,7 +3,7 @@ Public Class Form13
     ''' <summary>
     ''' Path of the document page, built in Load and reused by RefreshPage when it reloads.
     ''' </summary>
-    Private PreviousFile As String = ""
+    Private PageFile As String = ""
     ''' <summary>
     ''' Caption without the capture counter, so RefreshPage can append "[n]" without repeating it.
     ''' </summary>
@@ -45,7 +45,7 @@ Public Class Form13
                 ' The flag is cleared before each Navigate so that a True left by the previous
                 ' page cannot end the Wait early. Only WebBrowser1_DocumentCompleted sets it True.
                 DocumentLoadCompleted = False
-                WebBrowser1.Navigate(HTTP_Prefix & ALVIVIA_PPAD_ServerURL & URL39 & PreviousFile)
+                WebBrowser1.Navigate(HTTP_Prefix & ALVIVIA_PPAD_ServerURL & URL39 & PageFile)
                 Wait(EIM_Connect_Timeout * 1000, DocumentLoadCompleted)
 
                 Clipboard_Range = WebBrowser1.Document.DomDocument.body.createControlRange()
@@ -82,18 +82,18 @@ Public Class Form13
 
         ' Example: subitems 1, 2 and 4 of "A", "B" and "C", with subitem 3 = "PAGE01", give
         ' "/A_B_C-P1.html". Any other value of subitem 3 gives "-P3.html".
-        PreviousFile = "/"
-        PreviousFile = PreviousFile & Form1.ListView2.Items(Form1.ListView2.FocusedItem.Index).SubItems(1).Text & "_"
-        PreviousFile = PreviousFile & Form1.ListView2.Items(Form1.ListView2.FocusedItem.Index).SubItems(2).Text & "_"
+        PageFile = "/"
+        PageFile = PageFile & Form1.ListView2.Items(Form1.ListView2.FocusedItem.Index).SubItems(1).Text & "_"
+        PageFile = PageFile & Form1.ListView2.Items(Form1.ListView2.FocusedItem.Index).SubItems(2).Text & "_"
 
         If Form1.ListView2.Items(Form1.ListView2.FocusedItem.Index).SubItems(3).Text = "PAGE01" Then
-            PreviousFile = PreviousFile & Form1.ListView2.Items(Form1.ListView2.FocusedItem.Index).SubItems(4).Text & "-P1.html"
+            PageFile = PageFile & Form1.ListView2.Items(Form1.ListView2.FocusedItem.Index).SubItems(4).Text & "-P1.html"
         Else
-            PreviousFile = PreviousFile & Form1.ListView2.Items(Form1.ListView2.FocusedItem.Index).SubItems(4).Text & "-P3.html"
+            PageFile = PageFile & Form1.ListView2.Items(Form1.ListView2.FocusedItem.Index).SubItems(4).Text & "-P3.html"
         End If
 
         DocumentLoadCompleted = False
-        WebBrowser1.Navigate(HTTP_Prefix & ALVIVIA_PPAD_ServerURL & URL39 & PreviousFile)
+        WebBrowser1.Navigate(HTTP_Prefix & ALVIVIA_PPAD_ServerURL & URL39 & PageFile)
         Wait(EIM_Connect_Timeout * 1000, DocumentLoadCompleted)
 
         ' A title containing "EWC" means the document page already exists, so the form opens in
@@ -233,7 +233,7 @@ Public Class Form13
                     ' The form is reloaded only when another attempt remains, because the
                     ' submitted page no longer has the input fields. This wait already uses the
                     ' next attempt's longer timeout.
-                    If myRetryCounter <= CDbl(EIM_RetryConnection) And InStr(1, WebBrowser1.DocumentTitle, "ALVIVIA Web Confirm (EWC)") = 0 Then
+                    If myRetryCounter <= EIM_RetryConnection And InStr(1, WebBrowser1.DocumentTitle, "ALVIVIA Web Confirm (EWC)") = 0 Then
                         DocumentLoadCompleted = False
                         WebBrowser1.Navigate(HTTP_Prefix & ALVIVIA_PPAD_ServerURL & URL38)
                         Wait((EIM_Connect_Timeout + ((myRetryCounter - 1) * EIM_IncrementalStep)) * 1000, DocumentLoadCompleted)
@@ -241,7 +241,7 @@ Public Class Form13
 
                     DeleteTemporaryInternetFilesAfterNavigate()
 
-                Loop Until myRetryCounter > CDbl(EIM_RetryConnection) Or InStr(1, WebBrowser1.DocumentTitle, "ALVIVIA Web Confirm (EWC)") > 0
+                Loop Until myRetryCounter > EIM_RetryConnection Or InStr(1, WebBrowser1.DocumentTitle, "ALVIVIA Web Confirm (EWC)") > 0
 
                 ' An "ERROR:" title is reported before the success title is checked. Any other
                 ' title after the last attempt is reported as a timeout.

@@ -8,9 +8,7 @@ Public Class Form2
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         Dim I As Integer
         Dim bFlag As Boolean = False
-        Dim strCheck3 As String
-        Dim AWord1 As String
-        Dim AWord2 As String
+        Dim ControlledCode As String
         Dim strPassword As String
 
         If ComboBox1.Text = "" Or TextBox4.Text = "" Then
@@ -35,16 +33,14 @@ Public Class Form2
                 GoTo Skip
             End If
 
-            AWord1 = "[" & TextBox4.Text & "]"
-            AWord2 = GetHash(AWord1)
-            strPassword = LCase(AWord2)
+            strPassword = LCase(GetHash("[" & TextBox4.Text & "]"))
 Skip:
             MaxRetry = 1
             Do
                 Form1.ToolStripStatusLabel3.ForeColor = Color.Yellow : Form1.ToolStripStatusLabel3.Text = "สถานะดำเนินการ: ค้นหาผู้ใช้ (" & MaxRetry & ") - ส่งข้อมูลไปยังเครื่องแม่ข่าย zenratix."
                 If WebBrowser3.Document.GetElementById("ControlledCode") Is Nothing Then Exit Do
-                strCheck3 = WebBrowser3.Document.GetElementById("ControlledCode").GetAttribute("value")
-                WebBrowser3.Document.GetElementById("ApprovedCode").SetAttribute("value", ApprovedCode(strCheck3))
+                ControlledCode = WebBrowser3.Document.GetElementById("ControlledCode").GetAttribute("value")
+                WebBrowser3.Document.GetElementById("ApprovedCode").SetAttribute("value", ApprovedCode(ControlledCode))
                 WebBrowser3.Document.GetElementById("UserName").SetAttribute("value", ComboBox1.Text)
                 WebBrowser3.Document.GetElementById("Password").SetAttribute("value", strPassword)
                 DocumentLoadCompleted = False : WebBrowser3.Document.GetElementById("Submit").InvokeMember("click")

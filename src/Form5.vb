@@ -139,7 +139,7 @@ Public Class Form5
             ' ends on a "FINISH:" title or after EIM_RetryConnection attempts.
             Do
                 Form1.ToolStripStatusLabel3.ForeColor = Color.Yellow
-                Form1.ToolStripStatusLabel3.Text = "สถานะดำเนินการ: บันทึกข้อมูล (" & CStr(i) & ") - ส่งข้อมูลไปยังเครื่องแม่ข่าย zenratix."
+                Form1.ToolStripStatusLabel3.Text = "สถานะดำเนินการ: บันทึกข้อมูล (" & i & ") - ส่งข้อมูลไปยังเครื่องแม่ข่าย zenratix."
 
                 If WebBrowser2.Document.GetElementById("ControlledCode") Is Nothing Then Exit Do
                 Dim ControlledCode As String = WebBrowser2.Document.GetElementById("ControlledCode").GetAttribute("value")
@@ -164,7 +164,7 @@ Public Class Form5
                 WebBrowser2.Document.GetElementById("Submit").InvokeMember("click")
 
                 Form1.ToolStripStatusLabel3.ForeColor = Color.Yellow
-                Form1.ToolStripStatusLabel3.Text = "สถานะดำเนินการ: บันทึกข้อมูล (" & CStr(i) & ") - รอผลลัพท์จากเครื่องแม่ข่าย zenratix."
+                Form1.ToolStripStatusLabel3.Text = "สถานะดำเนินการ: บันทึกข้อมูล (" & i & ") - รอผลลัพท์จากเครื่องแม่ข่าย zenratix."
                 Wait((EIM_Connect_Timeout + ((i - 1) * EIM_IncrementalStep)) * 1000, DocumentLoadCompleted)
                 i += 1
                 ' Submit replaced the form page, so the form is loaded again before the next
@@ -184,13 +184,13 @@ Public Class Form5
                 MsgBox(WebBrowser2.DocumentTitle, MsgBoxStyle.Information, "ข้อความ: แจ้งจากเครื่องแม่ข่าย zenratix.")
 
                 ' The first field is a 1-based row number, and Form1's list is 0-based.
-                Dim i1 As Integer = inString(DocDetails, "^", 1) * 1 - 1
+                Dim RowIndex As Integer = inString(DocDetails, "^", 1) * 1 - 1
                 Dim TimeProce As String = inString(TimeStamp, " ", 1)
 
                 ' Shortens dd/MM/yyyy to dd/MM/yy: the first 6 characters plus the last two year
                 ' digits.
-                Form1.ListView1.Items.Item(i1).SubItems(13).Text = Mid(TimeProce, 1, 6) + Mid(TimeProce, 9, 2)
-                Form1.ListView1.Items.Item(i1).BackColor = Color.LightPink
+                Form1.ListView1.Items.Item(RowIndex).SubItems(13).Text = Mid(TimeProce, 1, 6) + Mid(TimeProce, 9, 2)
+                Form1.ListView1.Items.Item(RowIndex).BackColor = Color.LightPink
                 Form1.Button21.BackColor = Color.LightPink
             Else
                 MsgBox("'เวลาการเชื่อมต่อ' ที่กำหนดไว้ " & EIM_Connect_Timeout & " วินาที อาจไม่เพียงพอ", MsgBoxStyle.Exclamation, "คำเตือน: ไม่สามารถดำเนินการต่อได้!")
@@ -209,7 +209,6 @@ Public Class Form5
     ''' returns "".
     ''' </summary>
     Public Function UcaseCleanNonAlphaNumericThaiNumberConvert(ByVal OriginalString As String) As String
-        Dim TranslatedString As String
         Dim cmpStr As String = "0123456789ABCDEFGHIJKLMNOPQRSTUVWXYZ.-/_"
         Dim Temp As String = ""
         Dim ResultString As String = ""
@@ -233,9 +232,8 @@ Public Class Form5
                 ResultString = ResultString & Temp
             End If
         Next
-        TranslatedString = ResultString
 
-        UcaseCleanNonAlphaNumericThaiNumberConvert = TranslatedString
+        UcaseCleanNonAlphaNumericThaiNumberConvert = ResultString
     End Function
 
     ''' <summary>
@@ -565,7 +563,7 @@ Public Class Form5
                     ' ten times the first attempt's timeout.
                     Do
                         Form1.ToolStripStatusLabel3.ForeColor = Color.Yellow
-                        Form1.ToolStripStatusLabel3.Text = "สถานะดำเนินการ: บันทึกข้อมูล (" & CStr(i) & ") - ส่งข้อมูลไปยังเครื่องแม่ข่าย zenratix."
+                        Form1.ToolStripStatusLabel3.Text = "สถานะดำเนินการ: บันทึกข้อมูล (" & i & ") - ส่งข้อมูลไปยังเครื่องแม่ข่าย zenratix."
 
                         Dim ControlledCode As String = WebBrowser19.Document.GetElementById("ControlledCode").GetAttribute("value")
                         WebBrowser19.Document.GetElementById("ApprovedCode").SetAttribute("value", ApprovedCode(ControlledCode))
@@ -592,7 +590,7 @@ Public Class Form5
                         WebBrowser19.Document.GetElementById("Submit").InvokeMember("click")
 
                         Form1.ToolStripStatusLabel3.ForeColor = Color.Yellow
-                        Form1.ToolStripStatusLabel3.Text = "สถานะดำเนินการ: บันทึกข้อมูล (" & CStr(i) & ") - รอผลลัพท์จากเครื่องแม่ข่าย zenratix."
+                        Form1.ToolStripStatusLabel3.Text = "สถานะดำเนินการ: บันทึกข้อมูล (" & i & ") - รอผลลัพท์จากเครื่องแม่ข่าย zenratix."
                         Wait(((EIM_Connect_Timeout + ((i - 1) * EIM_IncrementalStep)) * 1000) * 10, DocumentLoadCompleted)
 
                         i += 1

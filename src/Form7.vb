@@ -52,18 +52,18 @@ Public Class Form7
         'PAGE01_PenSignature = true:PAGE03_PenSignature = false  -> อนึ่ง สิ่งแนบต่าง ๆ ลงนามเป็นอิเล็กทรอนิกส์ ยกเว้น PAGE01
         'PAGE01_PenSignature = false:PAGE03_PenSignature = true  -> อนึ่ง สิ่งแนบต่าง ๆ ลงนามเป็นอิเล็กทรอนิกส์ ยกเว้น PAGE03
         'PAGE01_PenSignature = false:PAGE03_PenSignature = false -> อนึ่ง สิ่งแนบต่าง ๆ ลงนามเป็นอิเล็กทรอนิกส์
-        Dim tempCheck As String = ""
-        If PAGE01_PenSignature = True And PAGE03_PenSignature = True Then tempCheck = ""
-        If PAGE01_PenSignature = True And PAGE03_PenSignature = False Then tempCheck = "สิ่งแนบ 'รายงานเหตุการณ์ที่กระทบต่อการซื้อขายไฟฟ้าฯ (PAGE03)' เป็นเอกสารที่ลงนามแบบอิเล็กทรอนิกส์"
-        If PAGE01_PenSignature = False And PAGE03_PenSignature = True Then tempCheck = "สิ่งแนบ 'รายงานปริมาณพลังงานไฟฟ้าที่ซื้อขายจริงสุทธิฯ (PAGE01)' เป็นเอกสารที่ลงนามแบบอิเล็กทรอนิกส์"
-        If PAGE01_PenSignature = False And PAGE03_PenSignature = False Then tempCheck = "สิ่งแนบ 'รายงานปริมาณพลังงานไฟฟ้าที่ซื้อขายจริงสุทธิฯ (PAGE01)' และ 'รายงานเหตุการณ์ที่กระทบต่อการซื้อขายไฟฟ้าฯ (PAGE03)' เป็นเอกสารที่ลงนามแบบอิเล็กทรอนิกส์"
+        Dim SignatureNote As String = ""
+        If PAGE01_PenSignature = True And PAGE03_PenSignature = True Then SignatureNote = ""
+        If PAGE01_PenSignature = True And PAGE03_PenSignature = False Then SignatureNote = "สิ่งแนบ 'รายงานเหตุการณ์ที่กระทบต่อการซื้อขายไฟฟ้าฯ (PAGE03)' เป็นเอกสารที่ลงนามแบบอิเล็กทรอนิกส์"
+        If PAGE01_PenSignature = False And PAGE03_PenSignature = True Then SignatureNote = "สิ่งแนบ 'รายงานปริมาณพลังงานไฟฟ้าที่ซื้อขายจริงสุทธิฯ (PAGE01)' เป็นเอกสารที่ลงนามแบบอิเล็กทรอนิกส์"
+        If PAGE01_PenSignature = False And PAGE03_PenSignature = False Then SignatureNote = "สิ่งแนบ 'รายงานปริมาณพลังงานไฟฟ้าที่ซื้อขายจริงสุทธิฯ (PAGE01)' และ 'รายงานเหตุการณ์ที่กระทบต่อการซื้อขายไฟฟ้าฯ (PAGE03)' เป็นเอกสารที่ลงนามแบบอิเล็กทรอนิกส์"
 
         ' A lone "-" is a placeholder and is replaced. Any other text is kept, and a note is
         ' added after " อนึ่ง ".
         If Trim(Form1.TextBox55.Text) = "-" Then
-            Form1.TextBox55.Text = tempCheck
-        ElseIf tempCheck <> "" Then
-            Form1.TextBox55.Text = Form1.TextBox55.Text & " อนึ่ง " & tempCheck
+            Form1.TextBox55.Text = SignatureNote
+        ElseIf SignatureNote <> "" Then
+            Form1.TextBox55.Text = Form1.TextBox55.Text & " อนึ่ง " & SignatureNote
         End If
 
         ModifiedApplication = True

@@ -100,7 +100,7 @@ Public Class Form8
                     Exit Sub
                 End If
                 Dim i As Integer
-                Dim ApprovedCodeX As String
+                Dim ControlledCode As String
                 Dim EditingText As String = ""
                 i = 1
                 Do
@@ -110,8 +110,8 @@ Public Class Form8
                     ' attempt, so each retry sends an ApprovedCode built from that page. A reload
                     ' that brought no form ends the attempts.
                     If WebBrowser18.Document.GetElementById("ControlledCode") Is Nothing Then Exit Do
-                    ApprovedCodeX = WebBrowser18.Document.GetElementById("ControlledCode").GetAttribute("value")
-                    WebBrowser18.Document.GetElementById("ApprovedCode").SetAttribute("value", ApprovedCode(ApprovedCodeX))
+                    ControlledCode = WebBrowser18.Document.GetElementById("ControlledCode").GetAttribute("value")
+                    WebBrowser18.Document.GetElementById("ApprovedCode").SetAttribute("value", ApprovedCode(ControlledCode))
                     WebBrowser18.Document.GetElementById("YearMonth").SetAttribute("value", inString(DocDetails, "^", 2))              'ปี-เดือน
                     WebBrowser18.Document.GetElementById("VendorSymbol").SetAttribute("value", inString(DocDetails, "^", 3))           'ชื่อย่อผู้ขาย
                     WebBrowser18.Document.GetElementById("DocType").SetAttribute("value", inString(DocDetails, "^", 5))                'ประเภทเอกสาร
@@ -165,12 +165,12 @@ Public Class Form8
                     MsgBox(WebBrowser18.DocumentTitle, MsgBoxStyle.Information, "ข้อความ: แจ้งจากเครื่องแม่ข่าย zenratix.")
                     '----------------------------------------------------------------------------------------------------------------------
                     'เปลี่ยนภูมิหลังของตารางข้อมูลให้เป็น Pink
-                    Dim iLeft As Integer
+                    Dim RowIndex As Integer
                     ' Field 1 is a 1-based row number. Multiplying by 1 converts it to a number,
                     ' and subtracting 1 turns it into the ListView index, for example "5" becomes
                     ' 4.
-                    iLeft = inString(DocDetails, "^", 1) * 1 - 1
-                    Form1.ListView1.Items(iLeft).BackColor = Color.LightPink
+                    RowIndex = inString(DocDetails, "^", 1) * 1 - 1
+                    Form1.ListView1.Items(RowIndex).BackColor = Color.LightPink
                     Form1.Button21.BackColor = Color.LightPink
                     '----------------------------------------------------------------------------------------------------------------------
                     Form1.ToolStripStatusLabel3.ForeColor = Color.Black
