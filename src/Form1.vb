@@ -16,8 +16,8 @@ Public Class Form1
     ''' Same codes as Form8.CheckErrorInput, and also 6 for ' and 7 for ", which the server's
     ''' database text must not hold.
     ''' </summary>
-    Public Function CheckErrorInputOracle(ByVal InputString As String, ByVal DetechSpace As Boolean) As Integer
-        Dim ErrorCode As Integer = Form8.CheckErrorInput(InputString, DetechSpace)
+    Public Function CheckErrorInputOracle(ByVal InputString As String, ByVal DetectEmpty As Boolean) As Integer
+        Dim ErrorCode As Integer = Form8.CheckErrorInput(InputString, DetectEmpty)
         If ErrorCode = 0 And InStr(1, InputString, "'") > 0 Then
             ErrorCode = 6
         ElseIf ErrorCode = 0 And InStr(1, InputString, """") > 0 Then

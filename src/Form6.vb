@@ -101,13 +101,13 @@ Public Class Form6
         End If
     End Sub
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        ' Any runtime error, for example a missing page element, lands at AAA. In the agreement
+        ' Any runtime error, for example a missing page element, lands at Failed. In the agreement
         ' that ends the program; in the calculation the error is shown and the window stays.
-        On Error GoTo AAA
+        On Error GoTo Failed
         If InStr(1, TargetURL, "|OTHER-AGREEMENT", CompareMethod.Binary) > 0 Then
             ' Empty identity text is taken as the user having removed it.
             If WebBrowser1.Document.GetElementById("NameSurname").GetAttribute("value") = "" Then
-                GoTo AAA
+                GoTo Failed
             Else
                 If UserTypeVerification = True Then
                     ' Accepts when the address matches the recorded one or none is recorded yet; a
@@ -137,7 +137,7 @@ Public Class Form6
                 Else
                     If InStr(1, TargetURL, "[กองทุน]", CompareMethod.Binary) > 0 And (InStr(1, TargetURL, "[IPP", CompareMethod.Binary) > 0 Or InStr(1, TargetURL, "[SPP", CompareMethod.Binary) > 0) Then
                         ' "* 1" turns the page text into a number; non-numeric text raises an
-                        ' error and goes to AAA.
+                        ' error and goes to Failed.
                         Form1.TextBox70.Text = WebBrowser1.Document.GetElementById("TotalEnergy_EWC").GetAttribute("value") * 1
                         Form1.ComboBox30.Text = "บาท"
                     ElseIf InStr(1, TargetURL, "[ไฟฟ้า]", CompareMethod.Binary) > 0 And InStr(1, TargetURL, "[SPP Non firm", CompareMethod.Binary) > 0 Then
@@ -165,7 +165,7 @@ Public Class Form6
             End If
         End If
         Exit Sub
-AAA:
+Failed:
         If InStr(1, TargetURL, "|OTHER-AGREEMENT", CompareMethod.Binary) = 0 Then
             MsgBox(Err.Description, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "คำเตือน: ไม่สามารถดำเนินการต่อได้!")
             Exit Sub

@@ -2,14 +2,14 @@ Imports System.Windows.Forms
 
 Public Class Form8
     ''' <summary>
-    ''' Returns only the first rule broken, checked in this order: empty (only when DetechSpace is
+    ''' Returns only the first rule broken, checked in this order: empty (only when DetectEmpty is
     ''' True), tab, \, |, ^. For example, "a\b|c" gives 3, not 4. These characters are refused
     ''' because ^ separates the fields that are sent.
     ''' </summary>
-    Public Function CheckErrorInput(ByVal InputString As String, ByVal DetechSpace As Boolean) As Integer
+    Public Function CheckErrorInput(ByVal InputString As String, ByVal DetectEmpty As Boolean) As Integer
         Dim ErrorCode As Integer = 0
         'NG Code: 0=ไม่พบความผิดพลาดใดๆ / 1=ห้ามมีค่าว่าง / 2=ห้ามมีแท็ป / 3=ห้ามมี \ / 4=ห้ามมี | / 5=ห้ามมี ^
-        If DetechSpace AndAlso InputString = "" Then
+        If DetectEmpty AndAlso InputString = "" Then
             ErrorCode = 1
         ElseIf InStr(1, InputString, vbTab) > 0 Then
             ErrorCode = 2

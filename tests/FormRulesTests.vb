@@ -12,7 +12,7 @@ Public Class FormRulesTests
     <Fact>
     Public Sub CheckErrorInputCodes()
         Ui.Run(Sub()
-            ' Text, DetechSpace, Form8 code, Oracle code.
+            ' Text, DetectEmpty, Form8 code, Oracle code.
             For Each c In {("a b-1.2", True, 0, 0), ("", True, 1, 1), ("", False, 0, 0), ("'" & vbTab & "\", True, 2, 2),
                            ("a'\|", True, 3, 3), ("""|^", True, 4, 4), ("^'", False, 5, 5), ("it's ""x""", True, 0, 6), ("""x""", False, 0, 7)}
                 Assert.Equal(c.Item3, Forms.Form8.CheckErrorInput(c.Item1, c.Item2))
