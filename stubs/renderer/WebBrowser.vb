@@ -239,22 +239,22 @@ Namespace Mono.WebKit
         Friend Shared Function Resolve(page As String, ref As String) As String
             ref = If(ref, "").Trim()
             If Regex.IsMatch(ref, "^[a-zA-Z][a-zA-Z0-9+.-]*:") Then Return ref
-            Dim b As New Uri(page)
+            Dim baseUri As New Uri(page)
             Dim path As String
             If ref = "" Then
-                path = b.PathAndQuery
+                path = baseUri.PathAndQuery
             ElseIf ref.StartsWith("//") Then
-                Return New Uri(b.Scheme & ":" & ref).AbsoluteUri
+                Return New Uri(baseUri.Scheme & ":" & ref).AbsoluteUri
             ElseIf ref.StartsWith("/") Then
                 path = ref
             ElseIf ref.StartsWith("?") Then
-                path = b.AbsolutePath & ref
+                path = baseUri.AbsolutePath & ref
             ElseIf ref.StartsWith("#") Then
-                path = b.PathAndQuery & ref
+                path = baseUri.PathAndQuery & ref
             Else
-                path = b.AbsolutePath.Substring(0, b.AbsolutePath.LastIndexOf("/"c) + 1) & ref
+                path = baseUri.AbsolutePath.Substring(0, baseUri.AbsolutePath.LastIndexOf("/"c) + 1) & ref
             End If
-            Return New Uri(b.Scheme & "://" & b.Authority & path).AbsoluteUri
+            Return New Uri(baseUri.Scheme & "://" & baseUri.Authority & path).AbsoluteUri
         End Function
 
         ' ---- IWebBrowser ----

@@ -12,14 +12,14 @@ Imports System.Globalization
 Imports System.Linq
 
 Module Server
-    Const B As String = "/sppx/EIM/"
-    Const DocFiles As String = B & "Attachment/Files/Document"
-    Const EwcFiles As String = B & "Attachment/Files/EWC"
-    Const ReportFiles As String = B & "WebConfirm/Files"
+    Const BasePath As String = "/sppx/EIM/"
+    Const DocFiles As String = BasePath & "Attachment/Files/Document"
+    Const EwcFiles As String = BasePath & "Attachment/Files/EWC"
+    Const ReportFiles As String = BasePath & "WebConfirm/Files"
     ReadOnly Codes As String() = {"8562", "3520", "2488", "2228", "9959", "6800", "9668", "5050", "6212", "4201"}
     ReadOnly U8 As New UTF8Encoding(False)
-    ReadOnly Inv As CultureInfo = CultureInfo.InvariantCulture
-    ReadOnly Rnd As New Random()
+    ReadOnly Invariant As CultureInfo = CultureInfo.InvariantCulture
+    ReadOnly Rng As New Random()
     ReadOnly Issued As New Dictionary(Of String, Integer)
     ReadOnly IssuedOrder As New Queue(Of String)
     Dim DataDir As String
@@ -30,31 +30,31 @@ Module Server
 
     ' Form pages: path -> {title, input ids, text shown above the form}.
     ReadOnly Forms As New Dictionary(Of String, String()) From {
-        {B & "Setting/user_details_search_md5.asp", {"EIM", "UserName Password", ""}},
-        {B & "Token/get_token_prompt.asp", {"EIM", "", ""}},
-        {B & "Token/del_token_prompt.asp", {"EIM", "", ""}},
-        {B & "Setting/transaction_details_prompt.asp", {"EIM", "UserName TransactionDetails", ""}},
-        {B & "Setting/view_table_details_prompt.asp", {"EIM", "TargetURL", ""}},
-        {B & "Setting/document_search.asp", {"EIM", "YearMonth VendorSymbol", ""}},
-        {B & "Cheque/cheque_prompt.asp", {"EIM ...", "VendorCode VendorINVNumber VendorTAXNumber InvoiceDate ApprovalAmounts YearMonth VendorSymbol CurrencyUnit", ""}},
-        {B & "Cheque/cheque_prompt_reload.asp", {"EIM ...", "VendorCode VendorINVNumber VendorTAXNumber InvoiceDate ApprovalAmounts YearMonth VendorSymbol CurrencyUnit", ""}},
-        {B & "Setting/document_editing_prompt_editor.asp", {"EIM", "YearMonth VendorSymbol DocType Product GrossAmount OnlineCodeOrALVIVIAReceivedCode EditingItem EditingType EditingText UserName", ""}},
-        {B & "Attachment/Upload01_2.aspx", {"EIM", "YearMonth VendorSymbolAndVandorCode DocType Product UserName AttachFile", ""}},
-        {B & "WebConfirm/webconfirm_prompt.asp", {"EWC", "SPPSymbol DataDetails", ""}},
-        {B & "WebConfirm/searching_prompt.asp", {"EWC", "SPPSymbol YearMonth", ""}},
-        {B & "WebConfirm/edit_prompt.asp", {"EWC", "SPPSymbol DOCNumber DOCStatus_OLD DOCStatus_NEW Value1 Value2 Remark Comment RealName Position", ""}},
-        {B & "WebConfirm/EWC_Details.asp", {"EWC", "SPPSymbol DOCNumber EIMVersion RealName Position CompanyName", "เอกสารยืนยันปริมาณพลังงานไฟฟ้า ALVIVIA Web Confirm (EWC) จะสร้างจากข้อมูลที่ผ่านการตรวจสอบ (Accept) แล้ว กดปุ่ม ยอมรับ เพื่อสร้างเอกสาร"}},
-        {B & "WebConfirm/EWC_Prompt.asp", {"EWC", "SPPSymbol DOCNumber EIMVersion RealName Position CompanyName", ""}}}
+        {BasePath & "Setting/user_details_search_md5.asp", {"EIM", "UserName Password", ""}},
+        {BasePath & "Token/get_token_prompt.asp", {"EIM", "", ""}},
+        {BasePath & "Token/del_token_prompt.asp", {"EIM", "", ""}},
+        {BasePath & "Setting/transaction_details_prompt.asp", {"EIM", "UserName TransactionDetails", ""}},
+        {BasePath & "Setting/view_table_details_prompt.asp", {"EIM", "TargetURL", ""}},
+        {BasePath & "Setting/document_search.asp", {"EIM", "YearMonth VendorSymbol", ""}},
+        {BasePath & "Cheque/cheque_prompt.asp", {"EIM ...", "VendorCode VendorINVNumber VendorTAXNumber InvoiceDate ApprovalAmounts YearMonth VendorSymbol CurrencyUnit", ""}},
+        {BasePath & "Cheque/cheque_prompt_reload.asp", {"EIM ...", "VendorCode VendorINVNumber VendorTAXNumber InvoiceDate ApprovalAmounts YearMonth VendorSymbol CurrencyUnit", ""}},
+        {BasePath & "Setting/document_editing_prompt_editor.asp", {"EIM", "YearMonth VendorSymbol DocType Product GrossAmount OnlineCodeOrALVIVIAReceivedCode EditingItem EditingType EditingText UserName", ""}},
+        {BasePath & "Attachment/Upload01_2.aspx", {"EIM", "YearMonth VendorSymbolAndVandorCode DocType Product UserName AttachFile", ""}},
+        {BasePath & "WebConfirm/webconfirm_prompt.asp", {"EWC", "SPPSymbol DataDetails", ""}},
+        {BasePath & "WebConfirm/searching_prompt.asp", {"EWC", "SPPSymbol YearMonth", ""}},
+        {BasePath & "WebConfirm/edit_prompt.asp", {"EWC", "SPPSymbol DOCNumber DOCStatus_OLD DOCStatus_NEW Value1 Value2 Remark Comment RealName Position", ""}},
+        {BasePath & "WebConfirm/EWC_Details.asp", {"EWC", "SPPSymbol DOCNumber EIMVersion RealName Position CompanyName", "เอกสารยืนยันปริมาณพลังงานไฟฟ้า ALVIVIA Web Confirm (EWC) จะสร้างจากข้อมูลที่ผ่านการตรวจสอบ (Accept) แล้ว กดปุ่ม ยอมรับ เพื่อสร้างเอกสาร"}},
+        {BasePath & "WebConfirm/EWC_Prompt.asp", {"EWC", "SPPSymbol DOCNumber EIMVersion RealName Position CompanyName", ""}}}
 
     Sub Main(args As String())
         If args.Length < 1 Then Console.WriteLine("usage: server.exe PORT [DATA_FOLDER]") : Environment.Exit(2)
         DataDir = FindData(If(args.Length > 1, args(1), ""))
-        Dim L As New HttpListener()
-        L.Prefixes.Add("http://127.0.0.1:" & args(0) & "/")
-        L.Start()
+        Dim listener As New HttpListener()
+        listener.Prefixes.Add("http://127.0.0.1:" & args(0) & "/")
+        listener.Start()
         Console.WriteLine("EIM server stub at http://127.0.0.1:" & args(0) & "/ data: " & DataDir)
         Do
-            Dim c = L.GetContext()
+            Dim c = listener.GetContext()
             Try
                 Handle(c)
             Catch ex As Exception
@@ -86,19 +86,19 @@ Module Server
             If c.Request.HttpMethod = "POST" Then ReadForm(c.Request) : html = Post(p) Else html = FormPage(p)
         Else
             Select Case p
-                Case B & "Setting/sync_date_time.asp"
-                    Dim t = Now.ToString("yyyy-MM-dd HH:mm:ss", Inv)
+                Case BasePath & "Setting/sync_date_time.asp"
+                    Dim t = Now.ToString("yyyy-MM-dd HH:mm:ss", Invariant)
                     html = Page(t, "<p>" & t & "</p>")
-                Case B & "Version/eim.html"
+                Case BasePath & "Version/eim.html"
                     Dim v = Rows("versions.txt")(0)
                     html = Page(v, "<p>EIM รุ่นล่าสุด: " & H(v) & "</p>")
-                Case B & "Setting/UserDetails.txt"
+                Case BasePath & "Setting/UserDetails.txt"
                     SendText(c, String.Join(vbCrLf, Rows("users.txt").Select(Function(s) s.Split("|"c)(0))))
-                Case B & "Setting/YearMonth.txt"
+                Case BasePath & "Setting/YearMonth.txt"
                     SendText(c, String.Join(vbCrLf, Rows("yearmonths.txt")))
-                Case B & "Setting/ALVIVIAVendorDetailLists_Unicode.txt"
+                Case BasePath & "Setting/ALVIVIAVendorDetailLists_Unicode.txt"
                     SendText(c, String.Join(vbCrLf, Rows("vendors.txt").Select(Function(s) s.Replace("|", vbTab))))
-                Case B & "Cheque/disclaimers.txt"
+                Case BasePath & "Cheque/disclaimers.txt"
                     SendText(c, String.Join(vbCrLf, Rows("disclaimers.txt")))
                 Case Else
                     Dim f = FilePath(p)
@@ -137,11 +137,11 @@ Module Server
         End Select
     End Function
 
-    Sub ReadForm(q As HttpListenerRequest)
+    Sub ReadForm(request As HttpListenerRequest)
         Fm = New Dictionary(Of String, String) : UpName = "" : UpData = Nothing
         Dim ms As New MemoryStream()
-        q.InputStream.CopyTo(ms)
-        Dim b = ms.ToArray(), ct = If(q.ContentType, "")
+        request.InputStream.CopyTo(ms)
+        Dim b = ms.ToArray(), ct = If(request.ContentType, "")
         If ct.StartsWith("multipart/form-data") Then
             Dim sep = U8.GetBytes("--" & ct.Substring(ct.IndexOf("boundary=") + 9).Split(";"c)(0).Trim(""""c))
             Dim pos = Find(b, sep, 0)
@@ -210,7 +210,7 @@ Module Server
 
     ' Issues a form: a one-time FormID remembers the ControlledCode its ApprovedCode must answer.
     Function NewForm(action As String, multipart As Boolean) As String
-        Dim fid = Guid.NewGuid().ToString("N"), code = Rnd.Next(10)
+        Dim fid = Guid.NewGuid().ToString("N"), code = Rng.Next(Codes.Length)
         Issued(fid) = code : IssuedOrder.Enqueue(fid)
         Do While IssuedOrder.Count > 5000 : Issued.Remove(IssuedOrder.Dequeue()) : Loop
         Return "<form method=""post"" action=""" & action & """" & If(multipart, " enctype=""multipart/form-data""", "") & ">" &
@@ -230,8 +230,8 @@ Module Server
 
     Function Post(p As String) As String
         Dim name = p.Substring(p.LastIndexOf("/"c) + 1)
-        Dim e = Check(name = "user_details_search_md5.asp" OrElse name = "get_token_prompt.asp")
-        If e <> "" Then Return Er(e)
+        Dim problem = Check(name = "user_details_search_md5.asp" OrElse name = "get_token_prompt.asp")
+        If problem <> "" Then Return Er(problem)
         Select Case name
             Case "get_token_prompt.asp" : Return GetToken()
             Case "del_token_prompt.asp" : Return DelToken()
@@ -297,7 +297,7 @@ Module Server
     End Function
 
     Function Stamp() As String
-        Return Now.ToString("yyyy-MM-dd'T'HH:mm:ss", Inv)
+        Return Now.ToString("yyyy-MM-dd'T'HH:mm:ss", Invariant)
     End Function
 
     Function Md5(s As String) As String
@@ -307,7 +307,7 @@ Module Server
     End Function
 
     Function Num(s As String, ByRef d As Decimal) As Boolean
-        Return Decimal.TryParse(s.Trim(), NumberStyles.Number, Inv, d)
+        Return Decimal.TryParse(s.Trim(), NumberStyles.Number, Invariant, d)
     End Function
 
     Function OneLine(s As String) As String
@@ -323,7 +323,7 @@ Module Server
     ' ---------------------------------------------------------------- session, login, log
     Function GetToken() As String
         Dim t = ""
-        For i = 1 To 20 : t &= "ABCDEFGHJKLMNPQRSTUVWXYZ23456789"(Rnd.Next(32)) : Next
+        For i = 1 To 20 : t &= "ABCDEFGHJKLMNPQRSTUVWXYZ23456789"(Rng.Next(32)) : Next
         AppendRow("tokens.txt", t & "||" & Stamp())
         Return Fin(t, "<p>RandomToken " & Inp("RandomToken", t) & "</p>")
     End Function
@@ -376,7 +376,7 @@ Module Server
         If m IsNot Nothing Then mac = m(1)
         If V("NameSurname") <> "" Then AppendRow("transactions.log", Stamp() & "|" & un & "|" & a(0) & " แสดงข้อตกลงการใช้งาน")
         ' The agreement form (form 0) goes back to this page; its ApprovedCode is filled here.
-        Dim f = NewForm(B & "Setting/view_table_details_prompt.asp", False)
+        Dim f = NewForm(BasePath & "Setting/view_table_details_prompt.asp", False)
         Dim code = CInt(Regex.Match(f, "id=""ControlledCode"" name=""ControlledCode"" value=""(\d)""").Groups(1).Value)
         Return Fin(a(0), "<h3>" & H(a(0)) & "</h3>" & String.Concat(a.Skip(1).Select(Function(s) "<p>" & H(s) & "</p>")) & f &
             Inp("ApprovedCode", Codes(code) & "-" & Tok, "hidden") & Inp("TargetURL", t, "hidden") &
@@ -416,15 +416,15 @@ Module Server
         Dim e As Decimal, total = "N/A", pk = "", op = "", pay = "", last = "", prev = "-"
         For Each r In Rows("reports.txt")
             Dim f = r.Split("^"c)
-            If f(0) = sym AndAlso f(4) = ym AndAlso f(5) = "1" AndAlso f(13) <> "Reject" AndAlso Num(f(6), e) Then total = e.ToString("0.000", Inv)
+            If f(0) = sym AndAlso f(4) = ym AndAlso f(5) = "1" AndAlso f(13) <> "Reject" AndAlso Num(f(6), e) Then total = e.ToString("0.000", Invariant)
         Next
         Dim cal = Rows("calculations.txt").Select(Function(s) s.Split("|"c)).FirstOrDefault(Function(f) f(0) = sym AndAlso f(1) = ym)
         If total <> "N/A" AndAlso cal IsNot Nothing Then
-            e = Decimal.Parse(total, Inv)
-            Dim ePk = Math.Round(e * Decimal.Parse(cal(2), Inv), 3), eOp = e - ePk
-            pk = ePk.ToString("0.000", Inv) : op = eOp.ToString("0.000", Inv)
-            Dim money = If(product = "กองทุน", e * Decimal.Parse(cal(5), Inv), ePk * Decimal.Parse(cal(3), Inv) + eOp * Decimal.Parse(cal(4), Inv))
-            pay = Math.Round(money, 2).ToString("0.00", Inv)
+            e = Decimal.Parse(total, Invariant)
+            Dim ePk = Math.Round(e * Decimal.Parse(cal(2), Invariant), 3), eOp = e - ePk
+            pk = ePk.ToString("0.000", Invariant) : op = eOp.ToString("0.000", Invariant)
+            Dim money = If(product = "กองทุน", e * Decimal.Parse(cal(5), Invariant), ePk * Decimal.Parse(cal(3), Invariant) + eOp * Decimal.Parse(cal(4), Invariant))
+            pay = Math.Round(money, 2).ToString("0.00", Invariant)
             Dim log = Rows("calc_log.txt").Select(Function(s) s.Split("|"c)).ToList()
             Dim mine = log.Where(Function(f) f(1) = sym AndAlso f(3) = product).ToList()
             If mine.Count > 0 Then prev = mine.Last()(0)
@@ -474,7 +474,7 @@ Module Server
                 "<tr><td>[6] จำนวนเงินชำระพร้อมหัก (VAT/Withhold)</td><td>" & H(f(6) & " " & f(7)) & "</td></tr>" &
                 "<tr><td>วันที่ดำเนินการจ่าย</td><td>" & H(f(8)) & "</td></tr><tr><td>วันที่จ่าย</td><td>" & H(f(9)) & "</td></tr>" &
                 "<tr><td>เลขที่เช็ค</td><td>" & H(f(10)) & "</td></tr></table>"
-            If Num(V("ApprovalAmounts").Replace(",", ""), amt) AndAlso amt <> Decimal.Parse(f(5), Inv) Then Return Fin("จำนวนเงินที่อนุมัติไม่ตรงกับข้อมูลการจ่ายเงิน!", tb)
+            If Num(V("ApprovalAmounts").Replace(",", ""), amt) AndAlso amt <> Decimal.Parse(f(5), Invariant) Then Return Fin("จำนวนเงินที่อนุมัติไม่ตรงกับข้อมูลการจ่ายเงิน!", tb)
             If f(8) = "-" Then Return Fin("อยู่ระหว่างดำเนินการจ่ายเงิน!", tb)
             If f(9) = "-" Then Return Fin("ดำเนินการจ่ายเงินแล้ว เมื่อ " & f(8), tb & "<p>ยังไม่ได้จ่ายเงิน/ส่งมอบเช็ค!</p>")
             Return Fin("จ่ายเงินแล้ว เมื่อ " & f(9) & " เลขที่เช็ค " & f(10), tb)
@@ -522,7 +522,7 @@ Module Server
         Dim dir = If(V("Product") = "EWC", EwcFiles, DocFiles) & "/" & ym & "/" & sym
         Dim ext = Path.GetExtension(UpName.Replace("\"c, "/"c)).ToLowerInvariant()
         If Not Regex.IsMatch(ext, "^\.[a-z0-9]{1,5}$") Then ext = ".dat"
-        Dim name = sym & "_" & Now.ToString("yyyyMMddHHmmss", Inv) & "_" & Rnd.Next(1000, 10000) & ext
+        Dim name = sym & "_" & Now.ToString("yyyyMMddHHmmss", Invariant) & "_" & Rng.Next(1000, 10000) & ext
         Directory.CreateDirectory(FilePath(dir))
         File.WriteAllBytes(FilePath(dir & "/" & name), UpData)
         AppendRow("uploads.log", Stamp() & "|" & CurUser(0) & "|" & dir & "/" & name & "|" & UpName & "|" & V("DocType"))
@@ -573,7 +573,7 @@ Module Server
             If f(13) <> "Waiting" AndAlso f(13) <> "Pending" Then Return Er("เอกสารสถานะ " & f(13) & " ไม่สามารถตรวจสอบซ้ำได้")
             f(13) = nw : f(16) = OneLine(V("Comment")) : f(17) = name & ";" & pos : f(18) = t
             f(14) = (Convert.ToInt64(Md5(String.Join("^", f)).Substring(0, 12), 16) Mod 1000000).ToString("000000")
-            f(15) = Rnd.Next(0, 1000000).ToString("000000")
+            f(15) = Rng.Next(0, 1000000).ToString("000000")
             f(19) &= t & " " & nw & " โดย " & name & ";"
         Else
             Return Er("DOCStatus_NEW ไม่ถูกต้อง: " & nw)
@@ -630,11 +630,11 @@ Module Server
         Using w = New BinaryWriter(File.Create(f))
             w.Write(New Byte() {66, 77})
             For Each n In {54 + px.Length, 0, 54, 40, Wd, Ht}
-                w.Write(CInt(n))
+                w.Write(n)
             Next
             w.Write(CShort(1)) : w.Write(CShort(24))
             For Each n In {0, px.Length, 2835, 2835, 0, 0}
-                w.Write(CInt(n))
+                w.Write(n)
             Next
             w.Write(px)
         End Using
