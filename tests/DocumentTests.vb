@@ -56,7 +56,7 @@ Public Class DocumentTests
                               Dim Prompt As String = b.Controls.OfType(Of Label)().First().Text
                               b.Controls.OfType(Of TextBox)().First().Text = If(Typed = "", Prompt.Substring(Prompt.Length - 4), Typed)
                           End If
-                          CType(b.AcceptButton, Button).PerformClick()
+                          b.AcceptButton.PerformClick()
                       End Sub)
     End Sub
 

@@ -97,8 +97,8 @@ Public Class ModuleTests
         Try
             RandomToken = "T0K3N"
             Dim Table As String() = {"8562", "3520", "2488", "2228", "9959", "6800", "9668", "5050", "6212", "4201"}
-            For i As Integer = 0 To 9
-                Assert.Equal(Table(i) & "-T0K3N", ApprovedCode(CStr(i)))
+            For i As Integer = 0 To Table.Length - 1
+                Assert.Equal(Table(i) & "-T0K3N", ApprovedCode(i))
             Next
             Assert.Equal("0000-T0K3N", ApprovedCode("10"))
             RandomToken = ""

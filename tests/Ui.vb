@@ -32,7 +32,7 @@ Public Module Ui
         Dim Failure As Exception = Nothing
         Dim Finished As New Threading.ManualResetEventSlim()
         Work.Add(Sub()
-                     Dim Caught As Threading.ThreadExceptionEventHandler = Sub(o, ex) If Failure Is Nothing Then Failure = ex.Exception
+                     Dim Caught As Threading.ThreadExceptionEventHandler = Sub(o, e) If Failure Is Nothing Then Failure = e.Exception
                      AddHandler Application.ThreadException, Caught
                      Dim Tick As New Timer With {.Interval = 100}
                      AddHandler Tick.Tick, AddressOf Answer

@@ -23,7 +23,7 @@ Public Class WebConfirmTests
                           Else
                               Dim Prompt As String = b.Controls.OfType(Of Label).First().Text
                               b.Controls.OfType(Of TextBox).First().Text = If(Prompt.Contains("YES"), "YES", Right(Prompt, 4))
-                              CType(b.AcceptButton, Button).PerformClick()
+                              b.AcceptButton.PerformClick()
                           End If
                       End Sub)
         Dim Main As Form1 = StartTests.StartForm1(User, Password)
@@ -72,29 +72,29 @@ Public Class WebConfirmTests
                        Assert.Equal({"1", "2569-11", "SPPA", "PAGE01", "WC000001", "สมชาย", "2026-12-02T09:15:00", "Accept", "สมศรี", "2026-12-03T14:00:00", "418203", "905531"}, Row(Main, 0))
                        Assert.Equal(2, Main.ListView2.Items.Count)
                        OnForm("Form10", Sub(f)
-                                            Dim g As Form10 = f
-                                            FillPage01(g, "1400000.25")
-                                            g.ComboBox3.Text = "05" : g.ComboBox4.Text = "08.00" : g.ComboBox5.Text = "05" : g.ComboBox6.Text = "09.15"
-                                            g.TextBox10.Text = "Main" : g.ComboBox9.Text = "ปรับแต่ง"
-                                            g.Button3.PerformClick()
-                                            g.Button35.PerformClick()
-                                            Attached = g.TextBox67.Text
+                                            Dim Entry As Form10 = f
+                                            FillPage01(Entry, "1400000.25")
+                                            Entry.ComboBox3.Text = "05" : Entry.ComboBox4.Text = "08.00" : Entry.ComboBox5.Text = "05" : Entry.ComboBox6.Text = "09.15"
+                                            Entry.TextBox10.Text = "Main" : Entry.ComboBox9.Text = "ปรับแต่ง"
+                                            Entry.Button3.PerformClick()
+                                            Entry.Button35.PerformClick()
+                                            Attached = Entry.TextBox67.Text
                                             ' The attachment box lists the stored files (URL25 |OTHER) in Form6.
                                             Dim Title As String = ""
                                             OnForm("Form6", Sub(v) Title = CType(v, Form6).WebBrowser1.DocumentTitle)
-                                            Handler(g, "TextBox68_MouseClick")
+                                            Handler(Entry, "TextBox68_MouseClick")
                                             Assert.Equal("FINISH: ไฟล์สิ่งแนบ 1 ไฟล์", Title)
-                                            g.Button1.PerformClick()
+                                            Entry.Button1.PerformClick()
                                         End Sub)
                        Main.Button27.PerformClick()
                        OnForm("Form10", Sub(f)
-                                            Dim g As Form10 = f
-                                            g.TabControl1.SelectTab(1)
-                                            g.ComboBox14.Text = "SPPA" : g.ComboBox13.Text = "2569-12" : g.TextBox9.Text = "06,13,20,27"
-                                            g.ComboBox12.Text = "10" : g.ComboBox11.Text = "08.00" : g.ComboBox10.Text = "10" : g.ComboBox8.Text = "16.00"
-                                            g.ComboBox15.Text = "M" : g.ComboBox7.Text = "DDTT"
-                                            g.Button5.PerformClick()
-                                            g.Button6.PerformClick()
+                                            Dim Entry As Form10 = f
+                                            Entry.TabControl1.SelectTab(1)
+                                            Entry.ComboBox14.Text = "SPPA" : Entry.ComboBox13.Text = "2569-12" : Entry.TextBox9.Text = "06,13,20,27"
+                                            Entry.ComboBox12.Text = "10" : Entry.ComboBox11.Text = "08.00" : Entry.ComboBox10.Text = "10" : Entry.ComboBox8.Text = "16.00"
+                                            Entry.ComboBox15.Text = "M" : Entry.ComboBox7.Text = "DDTT"
+                                            Entry.Button5.PerformClick()
+                                            Entry.Button6.PerformClick()
                                         End Sub)
                        Main.Button27.PerformClick()
                        Main.Button28.PerformClick()
@@ -118,17 +118,17 @@ Public Class WebConfirmTests
             Ui.Run(Sub()
                        Dim Main As Form1 = Start("sppa", "sppa1234")
                        OnForm("Form10", Sub(f)
-                                            Dim g As Form10 = f
-                                            FillPage01(g, "1400000.25")
-                                            g.TextBox2.Text = "ปรับ'ปรุง"
-                                            g.Button1.PerformClick()
+                                            Dim Entry As Form10 = f
+                                            FillPage01(Entry, "1400000.25")
+                                            Entry.TextBox2.Text = "ปรับ'ปรุง"
+                                            Entry.Button1.PerformClick()
                                             ' A "," in a row's meter text would shift the row's fields.
-                                            g.TextBox2.Text = "ปรับปรุง"
-                                            g.ComboBox3.Text = "05" : g.ComboBox4.Text = "08.00" : g.ComboBox5.Text = "05" : g.ComboBox6.Text = "09.15"
-                                            g.TextBox10.Text = "Main,Back" : g.ComboBox9.Text = "ปรับแต่ง"
-                                            g.Button3.PerformClick()
-                                            g.Button1.PerformClick()
-                                            Assert.True(g.Visible)
+                                            Entry.TextBox2.Text = "ปรับปรุง"
+                                            Entry.ComboBox3.Text = "05" : Entry.ComboBox4.Text = "08.00" : Entry.ComboBox5.Text = "05" : Entry.ComboBox6.Text = "09.15"
+                                            Entry.TextBox10.Text = "Main,Back" : Entry.ComboBox9.Text = "ปรับแต่ง"
+                                            Entry.Button3.PerformClick()
+                                            Entry.Button1.PerformClick()
+                                            Assert.True(Entry.Visible)
                                         End Sub)
                        Main.Button27.PerformClick()
                        Main.Close()
@@ -146,23 +146,23 @@ Public Class WebConfirmTests
             Ui.Run(Sub()
                        Dim Main As Form1 = Start("sppa", "sppa1234")
                        OnForm("Form12", Sub(f)
-                                            Dim g As Form12 = f
-                                            g.TextBox1.Text = "05,08.00,05,09.10,Main,ปรับแต่ง,;"
-                                            g.Button4.PerformClick()
-                                            Assert.True(g.Visible)
-                                            g.TextBox1.Text = Rows.Replace(";", ";" & vbLf)
-                                            g.Button4.PerformClick()
+                                            Dim Notepad As Form12 = f
+                                            Notepad.TextBox1.Text = "05,08.00,05,09.10,Main,ปรับแต่ง,;"
+                                            Notepad.Button4.PerformClick()
+                                            Assert.True(Notepad.Visible)
+                                            Notepad.TextBox1.Text = Rows.Replace(";", ";" & vbLf)
+                                            Notepad.Button4.PerformClick()
                                         End Sub)
                        OnForm("Form10", Sub(f)
-                                            Dim g As Form10 = f
-                                            FillPage01(g, "1400000.25")
-                                            Handler(g, "LinkLabel3_LinkClicked")
-                                            Assert.Equal({"05,08.00,05,09.15,Main,ปรับแต่ง,;", "30,23.45,31,00.00,Back,อื่นๆ,;", ""}, g.ListBox1.Items.Cast(Of String))
+                                            Dim Entry As Form10 = f
+                                            FillPage01(Entry, "1400000.25")
+                                            Handler(Entry, "LinkLabel3_LinkClicked")
+                                            Assert.Equal({"05,08.00,05,09.15,Main,ปรับแต่ง,;", "30,23.45,31,00.00,Back,อื่นๆ,;", ""}, Entry.ListBox1.Items.Cast(Of String))
                                             ' The row buttons work on the refilled list: add goes above the selected blank row, delete takes it away.
-                                            g.ComboBox3.Text = "06" : g.Button3.PerformClick()
-                                            g.ListBox1.SelectedIndex = 2 : g.Button7.PerformClick()
-                                            Assert.Equal(3, g.ListBox1.Items.Count)
-                                            g.Button1.PerformClick()
+                                            Entry.ComboBox3.Text = "06" : Entry.Button3.PerformClick()
+                                            Entry.ListBox1.SelectedIndex = 2 : Entry.Button7.PerformClick()
+                                            Assert.Equal(3, Entry.ListBox1.Items.Count)
+                                            Entry.Button1.PerformClick()
                                         End Sub)
                        OnForm("Form11", Sub(f) Assert.Equal("รายละเอียด", mode_public))
                        Main.ListView2.Items(0).Selected = True
@@ -188,27 +188,27 @@ Public Class WebConfirmTests
                        Dim Typed As New Queue(Of String)({"01,00.00,01,08.30,M;01,ปรับแต่ง,;", "x", "05,08.00,05,16.00,,DDTT,;"})
                        Ui.OnForm("", Sub(b)
                                          b.Controls.OfType(Of TextBox).First().Text = If(Typed.Count > 0, Typed.Dequeue(), "YES")
-                                         CType(b.AcceptButton, Button).PerformClick()
+                                         b.AcceptButton.PerformClick()
                                      End Sub)
                        OnForm("Form11", Sub(f)
-                                            Dim g As Form11 = f
-                                            g.ListView2.FocusedItem = g.ListView2.Items(0)
-                                            Handler(g, "ListView2_DoubleClick")
+                                            Dim Review As Form11 = f
+                                            Review.ListView2.FocusedItem = Review.ListView2.Items(0)
+                                            Handler(Review, "ListView2_DoubleClick")
                                         End Sub)
                        Main.ListView2.Items(0).Selected = True
                        Main.Button25.PerformClick()
                        Main.ListView2.Items(0).Selected = False
                        OnForm("Form11", Sub(f)
-                                            Dim g As Form11 = f
-                                            Assert.Equal({"PAGE03", "Waiting", "02,09,16,23,30", "แก้ไข"}, {g.Label10.Text, g.Label11.Text, g.TextBox1.Text, mode_public})
-                                            g.ListView2.FocusedItem = g.ListView2.Items(0)
-                                            Handler(g, "ListView2_DoubleClick") : Handler(g, "ListView2_DoubleClick")
-                                            g.TextBox1.Text = "02,09,16,23" : g.TextBox2.Text = "หยุดวันที่ 30"
+                                            Dim Review As Form11 = f
+                                            Assert.Equal({"PAGE03", "Waiting", "02,09,16,23,30", "แก้ไข"}, {Review.Label10.Text, Review.Label11.Text, Review.TextBox1.Text, mode_public})
+                                            Review.ListView2.FocusedItem = Review.ListView2.Items(0)
+                                            Handler(Review, "ListView2_DoubleClick") : Handler(Review, "ListView2_DoubleClick")
+                                            Review.TextBox1.Text = "02,09,16,23" : Review.TextBox2.Text = "หยุดวันที่ 30"
                                             ' A server lost after the form page: the timeout is reported.
                                             ALVIVIA_PPAD_ServerURL = Server.LostAfter(URL35)
-                                            g.Button4.PerformClick()
+                                            Review.Button4.PerformClick()
                                             ALVIVIA_PPAD_ServerURL = Server.Address
-                                            g.Button4.PerformClick()
+                                            Review.Button4.PerformClick()
                                         End Sub)
                        Main.ListView2.Items(1).Selected = True
                        Main.Button25.PerformClick()
@@ -235,10 +235,10 @@ Public Class WebConfirmTests
             Ui.Run(Sub()
                        Dim Main As Form1 = Start("somsri", "somsri1234")
                        OnForm("Form11", Sub(f)
-                                            Dim g As Form11 = f
-                                            g.Button1.PerformClick()
-                                            g.TextBox4.Text = "ตรวจแล้ว"
-                                            g.Button4.PerformClick()
+                                            Dim Review As Form11 = f
+                                            Review.Button1.PerformClick()
+                                            Review.TextBox4.Text = "ตรวจแล้ว"
+                                            Review.Button4.PerformClick()
                                         End Sub)
                        Main.ListView2.Items(2).Selected = True
                        Main.Button25.PerformClick()
@@ -247,11 +247,11 @@ Public Class WebConfirmTests
                        Assert.Equal({"3", "2569-12", "SPPB", "PAGE01", "WC000003", "มานี", "2026-12-10T11:05:00", "Accept", "สมศรี", Saved(18), Saved(14), Saved(15)}, Row(Main, 2))
                        Assert.Matches("^\d{6}$", Saved(14))
                        OnForm("Form11", Sub(f)
-                                            Dim g As Form11 = f
-                                            Assert.Equal("Waiting", g.Label11.Text)
-                                            g.Button2.PerformClick()
-                                            g.Button4.PerformClick()
-                                            Assert.True(g.Visible)
+                                            Dim Review As Form11 = f
+                                            Assert.Equal("Waiting", Review.Label11.Text)
+                                            Review.Button2.PerformClick()
+                                            Review.Button4.PerformClick()
+                                            Assert.True(Review.Visible)
                                         End Sub)
                        Main.Button25.PerformClick()
                        Assert.Equal("Accept", Row(Main, 2)(7))
@@ -269,10 +269,10 @@ Public Class WebConfirmTests
                        Dim Main As Form1 = Start("sppa", "sppa1234")
                        OnForm("Form11", Sub(f) CType(f, Form11).Button5.PerformClick())
                        OnForm("Form10", Sub(f)
-                                            Dim g As Form10 = f
-                                            Assert.Equal({"SPPA", "2569-11", "1,523,400.125", "01,00.00,01,08.30,M01,ปรับแต่ง,;"}, {g.ComboBox1.Text, g.ComboBox2.Text, g.TextBox1.Text, g.ListBox1.Items(0)})
-                                            Assert.Equal({True, False}, {g.CheckBox1.Checked, g.TabControl1.TabPages(1).Enabled})
-                                            g.Button1.PerformClick()
+                                            Dim Entry As Form10 = f
+                                            Assert.Equal({"SPPA", "2569-11", "1,523,400.125", "01,00.00,01,08.30,M01,ปรับแต่ง,;"}, {Entry.ComboBox1.Text, Entry.ComboBox2.Text, Entry.TextBox1.Text, Entry.ListBox1.Items(0)})
+                                            Assert.Equal({True, False}, {Entry.CheckBox1.Checked, Entry.TabControl1.TabPages(1).Enabled})
+                                            Entry.Button1.PerformClick()
                                         End Sub)
                        Main.ListView2.Items(0).Selected = True
                        Main.Button25.PerformClick()
@@ -301,11 +301,11 @@ Public Class WebConfirmTests
                            Main.Button26.PerformClick()
                            Main.Close()
                        End Sub
-            Ui.Run(Sub() Open(Sub(g)
-                                  Assert.Equal({"เปิดเอกสาร #1", "ยอมรับ", "EWC"}, {g.Text, g.Button1.Text, g.WebBrowser1.DocumentTitle})
-                                  g.Button1.PerformClick()
-                                  Assert.Equal("ตรวจสอบเอกสาร", g.Button1.Text)
-                                  g.Button1.PerformClick()
+            Ui.Run(Sub() Open(Sub(Viewer)
+                                  Assert.Equal({"เปิดเอกสาร #1", "ยอมรับ", "EWC"}, {Viewer.Text, Viewer.Button1.Text, Viewer.WebBrowser1.DocumentTitle})
+                                  Viewer.Button1.PerformClick()
+                                  Assert.Equal("ตรวจสอบเอกสาร", Viewer.Button1.Text)
+                                  Viewer.Button1.PerformClick()
                               End Sub))
             Assert.Equal({"สร้างเอกสารสำเร็จแล้ว", Md5Match}, Ui.Messages.Skip(1))
             Dim PagePath As String = IO.Path.Combine(Server.Data, "files" & URL39 & "/2569-11_SPPA_WC000001-P1.html")
@@ -316,10 +316,10 @@ Public Class WebConfirmTests
 
             ' The check compares with the page shown: a page whose code was changed differs.
             IO.File.WriteAllText(PagePath, Page.Replace("value=""b6aae608c910ac08789fcbbcf58e7ca2""", "value=""0"""))
-            Dim Stopped = Assert.Throws(Of Exception)(Sub() Ui.Run(Sub() Open(Sub(g)
-                                                                                  Assert.Equal("ตรวจสอบเอกสาร", g.Button1.Text)
-                                                                                  g.Button1.PerformClick()
-                                                                                  Assert.Throws(Of NotImplementedException)(AddressOf g.Button4.PerformClick)
+            Dim Stopped = Assert.Throws(Of Exception)(Sub() Ui.Run(Sub() Open(Sub(Viewer)
+                                                                                  Assert.Equal("ตรวจสอบเอกสาร", Viewer.Button1.Text)
+                                                                                  Viewer.Button1.PerformClick()
+                                                                                  Assert.Throws(Of NotImplementedException)(AddressOf Viewer.Button4.PerformClick)
                                                                               End Sub)))
             Assert.IsType(Of NotSupportedException)(Stopped.InnerException)
             Assert.Equal(Md5Match.Replace("เอกสาร : b6aae608c910ac08789fcbbcf58e7ca2", "เอกสาร : 0").Replace("ถูกต้องและตรงกัน", "มีความแตกต่างกัน"), Ui.Messages.Last())
@@ -333,15 +333,15 @@ Public Class WebConfirmTests
             Ui.Run(Sub()
                        Dim Main As Form1 = Start("somsri", "somsri1234")
                        OnForm("Form12", Sub(f)
-                                            Dim g As Form12 = f
-                                            Assert.Equal("01,00.00,01,08.30,M01,ปรับแต่ง,;" & vbNewLine, g.TextBox1.Text)
-                                            Assert.Equal({True, False}, {g.TextBox1.ReadOnly, g.Button4.Enabled})
+                                            Dim Notepad As Form12 = f
+                                            Assert.Equal("01,00.00,01,08.30,M01,ปรับแต่ง,;" & vbNewLine, Notepad.TextBox1.Text)
+                                            Assert.Equal({True, False}, {Notepad.TextBox1.ReadOnly, Notepad.Button4.Enabled})
                                         End Sub)
                        OnForm("Form11", Sub(f)
-                                            Dim g As Form11 = f
-                                            Assert.Equal({"มุมมอง: รายละเอียด", "1,523,400.125"}, {g.Label19.Text, g.TextBox1.Text})
-                                            Assert.Equal({False, False, True}, {g.Button1.Visible, g.Button4.Visible, g.TextBox4.ReadOnly})
-                                            Handler(g, "LinkLabel3_LinkClicked")
+                                            Dim Review As Form11 = f
+                                            Assert.Equal({"มุมมอง: รายละเอียด", "1,523,400.125"}, {Review.Label19.Text, Review.TextBox1.Text})
+                                            Assert.Equal({False, False, True}, {Review.Button1.Visible, Review.Button4.Visible, Review.TextBox4.ReadOnly})
+                                            Handler(Review, "LinkLabel3_LinkClicked")
                                         End Sub)
                        Main.ListView2.Items(0).Selected = True
                        Main.Button24.PerformClick()
@@ -357,21 +357,21 @@ Public Class WebConfirmTests
             Ui.Run(Sub()
                        Dim Main As Form1 = Start("sppa", "sppa1234")
                        OnForm("Form10", Sub(f)
-                                            Dim g As Form10 = f
-                                            FillPage01(g, "1.2.3")
-                                            g.Button1.PerformClick()
-                                            g.ComboBox1.Text = "SPPB" : g.TextBox1.Text = "5"
-                                            g.Button1.PerformClick()
+                                            Dim Entry As Form10 = f
+                                            FillPage01(Entry, "1.2.3")
+                                            Entry.Button1.PerformClick()
+                                            Entry.ComboBox1.Text = "SPPB" : Entry.TextBox1.Text = "5"
+                                            Entry.Button1.PerformClick()
                                             ' A server lost after the form page: both pages report the timeout.
-                                            g.ComboBox1.Text = "SPPA"
+                                            Entry.ComboBox1.Text = "SPPA"
                                             ALVIVIA_PPAD_ServerURL = Server.LostAfter(URL33)
-                                            g.Button1.PerformClick()
-                                            g.TabControl1.SelectTab(1)
-                                            g.ComboBox14.Text = "SPPA" : g.ComboBox13.Text = "2569-12" : g.TextBox9.Text = "06"
+                                            Entry.Button1.PerformClick()
+                                            Entry.TabControl1.SelectTab(1)
+                                            Entry.ComboBox14.Text = "SPPA" : Entry.ComboBox13.Text = "2569-12" : Entry.TextBox9.Text = "06"
                                             ALVIVIA_PPAD_ServerURL = Server.LostAfter(URL33)
-                                            g.Button6.PerformClick()
+                                            Entry.Button6.PerformClick()
                                             ALVIVIA_PPAD_ServerURL = Server.Address
-                                            Assert.True(g.Visible)
+                                            Assert.True(Entry.Visible)
                                         End Sub)
                        Main.Button27.PerformClick()
                        Main.Close()
